@@ -1,0 +1,245 @@
+Option Explicit On
+Module ListViewDragReorder
+
+    Private scrollDirection As Integer
+
+    Private dropTargetItem As ListViewItem
+
+    Private lastHighlightIndex As Integer
+
+    Private WithEvents tmrLVScroll As New Timer
+
+    Private dragSourceListView As ListView
+
+    Private dragStartIndex As Integer
+
+    Private Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As Integer, ByVal msg As Integer, ByVal wParam As Integer, ByRef lParam As Object) As Integer
+
+    Public Sub ReorderDroppedItems(ByVal e As ListView, ByVal i As System.Windows.Forms.DragEventArgs)
+        'If all is well...
+        If Not e.SelectedItems.Count = 0 Then
+            'Locate the dragged item in the ListView based upon the
+            'coordinates of the cursor relative to the ListView's workspace.
+            Dim targetItem As ListViewItem = e.GetItemAt(e.PointToClient(New Point(i.X, i.Y)).X, e.PointToClient(New Point(i.X, i.Y)).Y)
+
+            If Not targetItem Is Nothing Then
+                Dim savedView As View = View.LargeIcon
+
+                Dim targetIndex As Integer = targetItem.Index
+
+                ' A VB array bound is the last index, so this holds Count + 1 slots and only the
+                ' first Count are filled.
+                Dim draggedItems(e.SelectedItems.Count) As ListViewItem
+
+                Dim itemIndex As Integer
+
+                ' Take a copy of the selection first, because the Insert and Remove calls below
+                ' change SelectedItems while the loop runs.
+                For itemIndex = 0 To e.SelectedItems.Count - 1
+                    draggedItems(itemIndex) = e.SelectedItems.Item(itemIndex)
+                Next
+
+                For itemIndex = 0 To e.SelectedItems.Count - 1
+
+                    Dim draggedItem As ListViewItem = draggedItems(itemIndex)
+
+                    Dim insertIndex As Integer = targetIndex
+
+                    ' Dropping onto one of the dragged items ends the whole move, and any items
+                    ' not yet moved stay where they are.
+                    If insertIndex = draggedItem.Index Then
+                        e.Invalidate()
+                        Exit Sub
+                    Else
+                        ' When moving down, insert after the target, because removing the original
+                        ' then shifts it back one place. For example, item 2 dropped on 5 is
+                        ' inserted at 6 and ends at 5.
+                        If draggedItem.Index < insertIndex Then
+                            insertIndex = insertIndex + 1
+                        Else
+                            ' When moving up, adding itemIndex keeps the dragged items in their
+                            ' order. For example, items 4 and 5 dropped on 1 land at 1 and 2.
+                            insertIndex = targetIndex + itemIndex
+                        End If
+
+                        ' Insert a clone before removing the original, since one ListViewItem
+                        ' cannot sit in a list twice.
+                        Dim clonedItem As ListViewItem = CType(draggedItem.Clone, ListViewItem)
+
+                        ' savedView is only used in this branch, and the view is always set back
+                        ' to what it was.
+                        If e.View = View.LargeIcon Or e.View = View.SmallIcon Then
+                            'WORKAROUND FOR ListView FLICKER
+                            savedView = e.View
+
+                            e.Visible = False
+
+                            e.View = View.List
+
+                            e.Items.Insert(insertIndex, clonedItem)
+
+                            e.View = savedView
+
+                            e.Visible = True
+                            '/WORKAROUND FOR ListView FLICKER
+                        Else
+                            e.Items.Insert(insertIndex, clonedItem)
+                        End If
+
+                        e.Items.Remove(draggedItem)
+                        'Ensure that the newly inserted item is in view
+                        e.EnsureVisible(targetIndex)
+
+                        e.Items(targetIndex).Selected = True
+
+                        e.Focus()
+                    End If
+                Next
+
+            End If
+
+        End If
+    End Sub
+
+    Public Sub HandleDragEnter(ByVal e As System.Windows.Forms.DragEventArgs)
+        For formatIndex As Integer = 0 To e.Data.GetFormats.Length - 1
+            ' Only a matching format gets the Move effect. Otherwise the effect stays None and the
+            ' drop is refused.
+            If e.Data.GetFormats(formatIndex).Equals(StringTable.abr(534129954)) Then
+                e.Effect = DragDropEffects.Move
+            End If
+        Next
+    End Sub
+
+    Public Sub HandleDragOver(ByVal e As ListView, ByVal i As System.Windows.Forms.DragEventArgs)
+        Dim clientPoint As New Point(0, 0)
+
+        tmrLVScroll.Interval = 100
+
+        clientPoint.X = i.X
+
+        clientPoint.Y = i.Y
+
+        clientPoint = e.PointToClient(clientPoint)
+
+        dropTargetItem = e.GetItemAt(clientPoint.X, clientPoint.Y)
+
+        ' The scroll band is half the font height. For example, with a 16 px font, the top and
+        ' bottom 8 px start scrolling.
+        If clientPoint.Y <= e.Font.Height \ 2 Then
+            ' 0 and 1 are passed as the WM_VSCROLL wParam, scrolling one line up or down.
+            scrollDirection = 0
+
+            tmrLVScroll.Enabled = True
+        ElseIf clientPoint.Y >= (e.ClientSize.Height - e.Font.Height \ 2) Then
+            scrollDirection = 1
+
+            tmrLVScroll.Enabled = True
+        Else
+            tmrLVScroll.Enabled = False
+        End If
+
+        i.Effect = DragDropEffects.Move
+
+        clientPoint.X = i.X
+
+        clientPoint.Y = i.Y
+
+        clientPoint = e.PointToClient(clientPoint)
+
+        dropTargetItem = e.GetItemAt(clientPoint.X, clientPoint.Y)
+
+        ' Drawing here is not kept, so the next repaint erases the marker.
+        Dim g As Graphics = e.CreateGraphics
+
+        Dim markerColor As Color = Color.Red
+
+        Dim markerPen As New Pen(markerColor, 2)
+
+        Dim markerBrush As New SolidBrush(markerColor)
+
+        If e.Items.Count = 0 Or dropTargetItem Is Nothing Then
+            Exit Sub
+        ElseIf e.View = View.Details Or e.View = View.List Then
+            With dropTargetItem
+
+                ' The marker goes below the target when moving down and above it otherwise,
+                ' matching where ReorderDroppedItems inserts.
+                If .Index > dragStartIndex Then
+                    Dim bounds As Rectangle = .Bounds
+
+                    g.DrawLine(markerPen, New Point(bounds.X, bounds.Y + bounds.Height), New Point(bounds.X + e.Bounds.Width, bounds.Y + bounds.Height))
+
+                    g.FillPolygon(markerBrush, New Point() {New Point(bounds.X, bounds.Y + bounds.Height - 5), New Point(bounds.X + 5, bounds.Y + bounds.Height), New Point(bounds.X, bounds.Y + bounds.Height + 5)})
+
+                    g.FillPolygon(markerBrush, New Point() {New Point(e.Bounds.Width - 4, bounds.Y + bounds.Height - 5), New Point(e.Bounds.Width - 9, bounds.Y + bounds.Height), New Point(e.Bounds.Width - 4, bounds.Y + bounds.Height + 5)})
+                Else
+                    Dim bounds As Rectangle = .Bounds
+
+                    g.DrawLine(markerPen, New Point(bounds.X, bounds.Y), New Point(bounds.X + e.Bounds.Width, bounds.Y))
+
+                    g.FillPolygon(markerBrush, New Point() {New Point(bounds.X, bounds.Y - 5), New Point(bounds.X + 5, bounds.Y), New Point(bounds.X, bounds.Y + 5)})
+
+                    g.FillPolygon(markerBrush, New Point() {New Point(e.Bounds.Width - 4, bounds.Y - 5), New Point(e.Bounds.Width - 9, bounds.Y), New Point(e.Bounds.Width - 4, bounds.Y + 5)})
+                End If
+
+            End With
+        Else
+            With dropTargetItem
+
+                If .Index > dragStartIndex Then
+                    Dim bounds As Rectangle = .Bounds
+
+                    g.DrawLine(markerPen, New Point(bounds.X + bounds.Width, bounds.Y), New Point(bounds.X + bounds.Width, bounds.Y + bounds.Height))
+
+                    g.FillPolygon(markerBrush, New Point() {New Point(bounds.X + bounds.Width - 5, bounds.Y), New Point(bounds.X + bounds.Width + 5, bounds.Y), New Point(bounds.X + bounds.Width, bounds.Y + 5)})
+
+                    g.FillPolygon(markerBrush, New Point() {New Point(bounds.X + bounds.Width - 5, bounds.Y + bounds.Height), New Point(bounds.X + bounds.Width + 5, bounds.Y + bounds.Height), New Point(bounds.X + bounds.Width, bounds.Y + bounds.Height - 5)})
+                Else
+                    Dim bounds As Rectangle = .Bounds
+
+                    g.DrawLine(markerPen, New Point(bounds.X, bounds.Y), New Point(bounds.X, bounds.Y + bounds.Height))
+
+                    g.FillPolygon(markerBrush, New Point() {New Point(bounds.X - 5, bounds.Y), New Point(bounds.X + 5, bounds.Y), New Point(bounds.X, bounds.Y + 5)})
+
+                    g.FillPolygon(markerBrush, New Point() {New Point(bounds.X - 5, bounds.Y + bounds.Height), New Point(bounds.X + 5, bounds.Y + bounds.Height), New Point(bounds.X, bounds.Y + bounds.Height - 5)})
+                End If
+
+            End With
+        End If
+
+        ' The repaint happens only when the target changes. It clears the old marker without
+        ' flickering on every DragOver.
+        If Not IsNothing(dropTargetItem) AndAlso Not lastHighlightIndex = dropTargetItem.Index Then
+            e.BeginUpdate()
+            e.EndUpdate()
+            lastHighlightIndex = dropTargetItem.Index
+        End If
+
+    End Sub
+
+    Public Sub BeginItemDrag(ByVal e As ListView)
+        ' At least one item must be selected, or Item(0) throws.
+        dragStartIndex = e.SelectedIndices.Item(0)
+        dragSourceListView = e
+        e.DoDragDrop(e.SelectedItems, DragDropEffects.Move)
+    End Sub
+
+    Public Sub InvalidateView(ByVal e As ListView)
+        e.Invalidate()
+    End Sub
+
+    Private Sub ScrollControl(ByRef e As Control, ByRef i As Integer)
+        Const WM_VSCROLL As Integer = &H115
+        Try
+            ' Errors are swallowed so a timer tick never throws.
+            SendMessage(e.Handle.ToInt32, WM_VSCROLL, i, VariantType.Null)
+        Catch ex As Exception
+        End Try
+    End Sub
+
+    Private Sub tmrLVScroll_Tick(ByVal e As Object, ByVal i As System.EventArgs) Handles tmrLVScroll.Tick
+        ' This scrolls the list where the drag started, not the list under the pointer.
+        ScrollControl(dragSourceListView, scrollDirection)
+    End Sub
+End Module
