@@ -149,7 +149,7 @@ Namespace My
         End Sub
 
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = My.Forms.SFF
+            Me.MainForm = My.Forms.Form1
         End Sub
     End Class
 End Namespace

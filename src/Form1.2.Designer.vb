@@ -58,13 +58,13 @@ Partial Public Class Form1
     Friend WithEvents txtRobBase As System.Windows.Forms.TextBox
     Friend WithEvents btnCopyRobBase As System.Windows.Forms.PictureBox
     Friend WithEvents tblResultsCover As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents btnShowResult As ClickableControl
-    Friend WithEvents wpFinally As VisibleControl
+    Friend WithEvents btnShowResult As OptionButton
+    Friend WithEvents wpFinally As CommitLabel
     Friend WithEvents tableLayoutPanel9 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents btnSaveProject As ClickableControl
-    Friend WithEvents btnRobotExport As ClickableControl
-    Friend WithEvents btnPrintReport As ClickableControl
-    Friend WithEvents btnPatent As ClickableControl
+    Friend WithEvents btnSaveProject As OptionButton
+    Friend WithEvents btnRobotExport As OptionButton
+    Friend WithEvents btnPrintReport As OptionButton
+    Friend WithEvents btnPatent As OptionButton
     Friend WithEvents txt1rY As System.Windows.Forms.TextBox
     Friend WithEvents pnlResults As System.Windows.Forms.Panel
     Friend WithEvents cbxRobType As System.Windows.Forms.ComboBox
@@ -73,11 +73,11 @@ Partial Public Class Form1
     Friend WithEvents btnProjectInfoLoadDefault As System.Windows.Forms.LinkLabel
     Friend WithEvents btnProjectInfoSaveDefault As System.Windows.Forms.LinkLabel
     Friend WithEvents btnProjectInfoClear As System.Windows.Forms.LinkLabel
-    Friend WithEvents wpLanguage As VisibleControl
+    Friend WithEvents wpLanguage As CommitLabel
     Friend WithEvents tableLayoutPanel5 As System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents btnLngGerman As ClickableControl
-    Friend WithEvents btnLngEnglish As ClickableControl
-    Friend WithEvents wpConfig As VisibleControl
+    Friend WithEvents btnLngGerman As OptionButton
+    Friend WithEvents btnLngEnglish As OptionButton
+    Friend WithEvents wpConfig As CommitLabel
     Friend WithEvents tableLayoutPanel8 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents label44 As System.Windows.Forms.Label
     Friend WithEvents label45 As System.Windows.Forms.Label
@@ -87,4 +87,185 @@ Partial Public Class Form1
     Friend WithEvents tableLayoutPanel11 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents label47 As System.Windows.Forms.Label
     Friend WithEvents dongleSnTextBox As System.Windows.Forms.TextBox
+    Friend Shadows WithEvents CancelButton As OptionButton
+    Friend WithEvents Flow8 As FlowLayoutPanel
+    Friend WithEvents Caption32 As Label
+    Friend WithEvents DataSource As ControlHost
+    Friend WithEvents MainPanel As CommitLabel
+    Friend WithEvents ChartLayout As TableLayoutPanel
+    Friend WithEvents ApplyButton As OptionButton
+    Friend WithEvents ChartButton As OptionButton
+    Friend WithEvents ActionButton5 As OptionButton
+    Friend WithEvents SidePanel As CommitLabel
+    Friend WithEvents LayoutTable As TableLayoutPanel
+    Friend WithEvents ThresholdBox As TextBox
+    Friend WithEvents ThresholdLabel As Label
+    Friend WithEvents WeightBox As TextBox
+    Friend WithEvents WeightLabel As Label
+    Friend WithEvents ScaleLabel As Label
+    Friend WithEvents InputBox As TextBox
+    Friend WithEvents InputCaption As Label
+    Friend WithEvents OutputBox As TextBox
+    Friend WithEvents ParameterBox As TextBox
+    Friend WithEvents ParameterCaption As Label
+    Friend WithEvents OutputCaption As Label
+    Friend WithEvents StatusLabel As Label
+    Friend WithEvents NoteBox As TextBox
+    Friend WithEvents NoteLabel As Label
+    Friend WithEvents HeaderLabel As Label
+    Friend WithEvents FooterLabel As Label
+    Friend WithEvents OptionsFlow As FlowLayoutPanel
+    Friend WithEvents OptionRadioA As RadioButton
+    Friend WithEvents OptionRadioB As RadioButton
+    Friend WithEvents OptionRadioD As RadioButton
+    Friend WithEvents OptionRadioC As RadioButton
+    Friend WithEvents OptionCaption As Label
+    Friend WithEvents OptionNote As Label
+    Friend WithEvents ScaleBox As TextBox
+    Friend WithEvents OffsetBox As TextBox
+    Friend WithEvents LimitBox As TextBox
+    Friend WithEvents Selector1 As ComboBox
+    Friend WithEvents DatePicker1 As DateTimePicker
+    Friend WithEvents Flow7 As FlowLayoutPanel
+    Friend WithEvents Link1 As LinkLabel
+    Friend WithEvents Link2 As LinkLabel
+    Friend WithEvents Link3 As LinkLabel
+    Friend WithEvents ResultPanel As CommitLabel
+    Friend WithEvents ResultLayout As TableLayoutPanel
+    Friend WithEvents ButtonFlow As FlowLayoutPanel
+    Friend WithEvents RunButton As Button
+    Friend WithEvents ExportButton As Button
+    Friend WithEvents ImportButton As Button
+    Friend WithEvents ResetButton As Button
+    Friend WithEvents ResultList As ListView
+    Friend WithEvents ColumnName As ColumnHeader
+    Friend WithEvents ColumnValue As ColumnHeader
+    Friend WithEvents ColumnUnit As ColumnHeader
+    Friend WithEvents ColumnError As ColumnHeader
+    Friend WithEvents HistoryList As ListView
+    Friend WithEvents HistoryColumnA As ColumnHeader
+    Friend WithEvents HistoryColumnB As ColumnHeader
+    Friend WithEvents HistoryColumnC As ColumnHeader
+    Friend WithEvents HistoryColumnD As ColumnHeader
+    Friend WithEvents HistoryColumnE As ColumnHeader
+    Friend WithEvents HistoryColumnF As ColumnHeader
+    Friend WithEvents HistoryColumnG As ColumnHeader
+    Friend WithEvents HistoryLabel As Label
+    Friend WithEvents HistoryCaption As Label
+    Friend WithEvents ToolFlow As FlowLayoutPanel
+    Friend WithEvents BrowseButton As Button
+    Friend WithEvents CopyButton As Button
+    Friend WithEvents SaveButton As Button
+    Friend WithEvents LoadButton As Button
+    Friend WithEvents Caption35 As Label
+    Friend WithEvents ChartPanel As CommitLabel
+    Friend WithEvents FooterLayout As TableLayoutPanel
+    Friend WithEvents Grid1 As TableLayoutPanel
+    Friend WithEvents ChartImage As PictureBox
+    Friend WithEvents Grid2 As TableLayoutPanel
+    Friend WithEvents Caption22 As Label
+    Friend WithEvents Flow3 As FlowLayoutPanel
+    Friend WithEvents Option1 As RadioButton
+    Friend WithEvents Option2 As RadioButton
+    Friend WithEvents Flow1 As FlowLayoutPanel
+    Friend WithEvents Caption7 As Label
+    Friend WithEvents Caption5 As Label
+    Friend WithEvents Input5 As TextBox
+    Friend WithEvents Caption6 As Label
+    Friend WithEvents Caption18 As Label
+    Friend WithEvents Input11 As TextBox
+    Friend WithEvents Caption19 As Label
+    Friend WithEvents Caption20 As Label
+    Friend WithEvents Input12 As TextBox
+    Friend WithEvents Caption21 As Label
+    Friend WithEvents Panel1 As Panel
+    Friend WithEvents FitLayout As TableLayoutPanel
+    Friend WithEvents Caption4 As Label
+    Friend WithEvents Caption14 As Label
+    Friend WithEvents Caption15 As Label
+    Friend WithEvents Flow4 As FlowLayoutPanel
+    Friend WithEvents Option3 As RadioButton
+    Friend WithEvents Option4 As RadioButton
+    Friend WithEvents Option6 As RadioButton
+    Friend WithEvents Option5 As RadioButton
+    Friend WithEvents Caption17 As Label
+    Friend WithEvents FitFlow As FlowLayoutPanel
+    Friend WithEvents FitLabel As Label
+    Friend WithEvents FitBox As TextBox
+    Friend WithEvents FitCaption As Label
+    Friend WithEvents ErrorBox As TextBox
+    Friend WithEvents ErrorLabel As Label
+    Friend WithEvents ErrorValueBox As TextBox
+    Friend WithEvents Picture1 As PictureBox
+    Friend WithEvents ErrorFlow As FlowLayoutPanel
+    Friend WithEvents SlopeLabel As Label
+    Friend WithEvents SlopeBox As TextBox
+    Friend WithEvents InterceptLabel As Label
+    Friend WithEvents InterceptBox As TextBox
+    Friend WithEvents RSquaredLabel As Label
+    Friend WithEvents Input1 As TextBox
+    Friend WithEvents Caption1 As Label
+    Friend WithEvents Input2 As TextBox
+    Friend WithEvents Caption2 As Label
+    Friend WithEvents Input3 As TextBox
+    Friend WithEvents Caption3 As Label
+    Friend WithEvents Input4 As TextBox
+    Friend WithEvents Picture2 As PictureBox
+    Friend WithEvents Flow5 As FlowLayoutPanel
+    Friend WithEvents Input13 As TextBox
+    Friend WithEvents Picture4 As PictureBox
+    Friend WithEvents Flow2 As FlowLayoutPanel
+    Friend WithEvents Caption8 As Label
+    Friend WithEvents Input6 As TextBox
+    Friend WithEvents Caption9 As Label
+    Friend WithEvents Input7 As TextBox
+    Friend WithEvents Caption10 As Label
+    Friend WithEvents Input8 As TextBox
+    Friend WithEvents Caption11 As Label
+    Friend WithEvents Input9 As TextBox
+    Friend WithEvents Caption12 As Label
+    Friend WithEvents Input15 As TextBox
+    Friend WithEvents Caption13 As Label
+    Friend WithEvents Input10 As TextBox
+    Friend WithEvents Picture3 As PictureBox
+    Friend WithEvents Caption16 As Label
+    Friend WithEvents Caption23 As Label
+    Friend WithEvents Caption24 As Label
+    Friend WithEvents Flow6 As FlowLayoutPanel
+    Friend WithEvents Input14 As TextBox
+    Friend WithEvents Picture5 As PictureBox
+    Friend WithEvents Grid3 As TableLayoutPanel
+    Friend WithEvents ActionButton1 As OptionButton
+    Friend WithEvents MarkerView1 As CommitLabel
+    Friend WithEvents Grid4 As TableLayoutPanel
+    Friend WithEvents ActionButton3 As OptionButton
+    Friend WithEvents ActionButton4 As OptionButton
+    Friend WithEvents ActionButton2 As OptionButton
+    Friend WithEvents ActionButton8 As OptionButton
+    Friend WithEvents MarkerView2 As CommitLabel
+    Friend WithEvents Grid5 As TableLayoutPanel
+    Friend WithEvents ActionButton6 As OptionButton
+    Friend WithEvents ActionButton7 As OptionButton
+    Friend WithEvents MarkerView3 As CommitLabel
+    Friend WithEvents Grid6 As TableLayoutPanel
+    Friend WithEvents Grid8 As TableLayoutPanel
+    Friend WithEvents Caption34 As Label
+    Friend WithEvents Caption28 As Label
+    Friend WithEvents Input16 As TextBox
+    Friend WithEvents Caption30 As Label
+    Friend WithEvents Input18 As TextBox
+    Friend WithEvents Caption29 As Label
+    Friend WithEvents Input17 As TextBox
+    Friend WithEvents Caption31 As Label
+    Friend WithEvents Input19 As TextBox
+    Friend WithEvents Caption25 As Label
+    Friend WithEvents Caption26 As Label
+    Friend WithEvents Grid7 As TableLayoutPanel
+    Friend WithEvents Caption33 As Label
+    Friend WithEvents Selector2 As ComboBox
+    Friend WithEvents Caption27 As Label
+    Friend WithEvents ToolStripMenuItem1 As ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As ToolStripMenuItem
+    Friend WithEvents Flow9 As FlowLayoutPanel
+    Friend WithEvents Caption36 As Label
 End Class

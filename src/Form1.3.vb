@@ -12,7 +12,6 @@ Partial Public Class Form1
     Friend WithEvents backButton As Button
     Friend WithEvents coordLabel As Label
 
-    Private Declare Function InternetGetConnectedState Lib "wininet.dll" (ByRef Description As Integer, ByVal ReservedValue As Integer) As Boolean
 
 #Region " Control Events "
     Private Sub AdministratorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -388,7 +387,7 @@ Partial Public Class Form1
             Dim alignment As New RefreshCallback(AddressOf RunAlignment)
             ' RunAlignment runs on a thread-pool thread. OnAsyncCompletedA is called on that
             ' thread when it ends.
-            alignment.BeginInvoke(New AsyncCallback(AddressOf OnAsyncCompletedA), Nothing)
+            alignment.BeginInvoke(New AsyncCallback(AddressOf UpdateDisplayOnUiThread), Nothing)
         End If
     End Sub
 #End Region

@@ -4,8 +4,6 @@ Imports System.Drawing.Drawing2D
 Partial Public Class Form1
     Inherits Form
 
-    ' p1 is a reserved Integer, set to zero.
-    Private Declare Function InternetGetConnectedState Lib "wininet.dll" (ByRef p0 As Integer, ByVal p1 As Integer) As Boolean
 
 #Region "HELPER FUNCTIONS"
 

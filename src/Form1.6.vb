@@ -4,8 +4,6 @@ Imports System.Xml.Serialization
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    'Überprüfung ob Verbindung zum Internet vorhanden
-    Private Declare Function InternetGetConnectedState Lib "wininet.dll" (ByRef p0 As Int32, ByVal p1 As Int32) As Boolean
 
     Private Function SerializeProjectInfo(ByVal e As List(Of ProjectInfo)) As String
         Dim xDoc As New Xml.XmlDocument
@@ -135,7 +133,7 @@ Partial Public Class Form1
             Call UpdateTitle()
 
             Me.GetDataSource.kx(Me.GetSidePanel, False)
-            RefreshResults()
+            ResetCalibrationListViews()
             If Me.ProjectAct.Result Then
                 Me.GetFitLayout.BringToFront()
                 Me.GetChartPanel.pp(True)
@@ -242,7 +240,7 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnEditLinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
-        EditProject()
+        ResetCalibrationFields()
     End Sub
 
     Private Sub OnBrowseSaveLinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs)
@@ -327,7 +325,7 @@ Partial Public Class Form1
                 Me.lStatMesCountValue.Text = Localizer.FormatTranslated(My.Resources.str40, New String() {CStr(iDonID)})
 
                 Dim fetchUpgrade As FetchUpgradeHandler = New FetchUpgradeHandler(AddressOf FetchUpgradeInfo)
-                fetchUpgrade.BeginInvoke(AddressOf OnAsyncCompletedB, Nothing)
+                fetchUpgrade.BeginInvoke(AddressOf RefreshUpgradeStatus, Nothing)
 
             Else
 
@@ -541,7 +539,7 @@ Partial Public Class Form1
                 Me.Selector2.SelectedIndex = 0
         End Select
         'Eventhandler setzen, da beim Festlegen des Index ein Eventhandler aufgerufen wurde.
-        AddHandler Me.Selector2.SelectedIndexChanged, AddressOf OnRefreshClick
+        AddHandler Me.Selector2.SelectedIndexChanged, AddressOf ApplyLanguageSelection
         Me.GetDataSource.kx(Me.MarkerView3, False)
 
     End Sub
@@ -595,31 +593,31 @@ Partial Public Class Form1
 #End Region
 
     Private Sub OnRemoveRobPosClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If Not ConfirmListChange() Then Exit Sub
+        If Not CalibrationReadyToCheck() Then Exit Sub
         Do While Me.GetHistoryList.SelectedItems.Count > 0
             Me.GetHistoryList.Items.Remove(Me.GetHistoryList.SelectedItems(0))
         Loop
-        RefreshResults()
+        ResetCalibrationListViews()
     End Sub
 
     Private Sub OnClearRobPosClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If Not ConfirmListChange() Then Exit Sub
+        If Not CalibrationReadyToCheck() Then Exit Sub
         Me.GetHistoryList.Items.Clear()
-        RefreshResults()
+        ResetCalibrationListViews()
     End Sub
 
     Private Sub OnRemoveRefPosClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If Not ConfirmListChange() Then Exit Sub
+        If Not CalibrationReadyToCheck() Then Exit Sub
         Do While Me.GetResultList.SelectedItems.Count > 0
             Me.GetResultList.Items.Remove(Me.GetResultList.SelectedItems(0))
         Loop
-        RefreshResults()
+        ResetCalibrationListViews()
     End Sub
 
     Private Sub OnClearRefPosClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If Not ConfirmListChange() Then Exit Sub
+        If Not CalibrationReadyToCheck() Then Exit Sub
         Me.GetResultList.Items.Clear()
-        RefreshResults()
+        ResetCalibrationListViews()
     End Sub
 
     Private Sub OnPrintPreviewClicked(ByVal sender As System.Object, ByVal e As System.EventArgs)

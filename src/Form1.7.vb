@@ -5,9 +5,6 @@ Imports System.Drawing.Printing
 Partial Public Class Form1
     Inherits Form
 
-    Private Declare Function InternetGetConnectedState Lib "wininet.dll" _
-                      (ByRef p0 As Integer, _
-                      ByVal p1 As Integer) As Boolean
 
     ''' <summary>
     ''' Prints the whole report on one page. HasMorePages is never set, so nothing continues onto a
@@ -291,9 +288,9 @@ Partial Public Class Form1
         e.Graphics.DrawString(StringTable.abr(534146481), BFont, EBrush, x + 180, y - BFont.GetHeight)
         e.Graphics.DrawString(GetInterceptBox().Text, SFont, NBrush, x + 200, y - SFont.GetHeight)
         e.Graphics.DrawString(StringTable.abr(534146488), BFont, EBrush, x + 280, y - BFont.GetHeight)
-        e.Graphics.DrawString(Input16().Text, SFont, NBrush, x + 300, y - SFont.GetHeight)
+        e.Graphics.DrawString(Input1().Text, SFont, NBrush, x + 300, y - SFont.GetHeight)
         e.Graphics.DrawString(StringTable.abr(534146467), BFont, EBrush, x + 380, y - BFont.GetHeight)
-        e.Graphics.DrawString(Input17().Text, SFont, NBrush, x + 405, y - SFont.GetHeight)
+        e.Graphics.DrawString(Input2().Text, SFont, NBrush, x + 405, y - SFont.GetHeight)
         e.Graphics.DrawString(StringTable.abr(534146477), BFont, EBrush, x + 480, y - BFont.GetHeight)
         e.Graphics.DrawString(Input3().Text, SFont, NBrush, x + 505, y - SFont.GetHeight)
         e.Graphics.DrawString(StringTable.abr(534146519), BFont, EBrush, x + 580, y - BFont.GetHeight)
@@ -334,7 +331,7 @@ Partial Public Class Form1
         If Open.ShowDialog = DialogResult.OK Then
             ' Confirmation comes after a file is picked. If NewFunctionPreCheck returns False,
             ' nothing is loaded and CDB is skipped.
-            If NewFunctionPreCheck() = False Then
+            If CalibrationReadyToCheck() = False Then
                 Exit Sub
             End If
             If GetOptionRadioA().Checked Then
@@ -348,7 +345,7 @@ Partial Public Class Form1
                     LoadLabeledPoints(Open.FileName)
                 End If
             End If
-            CDB()
+            ResetCalibrationListViews()
         End If
     End Sub
     Private Sub OpenDataFile(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -359,7 +356,7 @@ Partial Public Class Form1
             ' Unlike BrowseAndLoad, existence is checked before confirmation here, so a missing
             ' file never triggers NewFunctionPreCheck or CDB.
             If IO.File.Exists(Open.FileName) Then
-                If NewFunctionPreCheck() = False Then
+                If CalibrationReadyToCheck() = False Then
                     Exit Sub
                 End If
                 ' GetExtension includes the leading dot and the result is lowercased, so the
@@ -377,7 +374,7 @@ Partial Public Class Form1
                     ' version, and CDB still runs afterwards.
                     MessageBox.Show(Localizer.FormatTranslated(StringTable.abr(534146128), Nothing), Me.ProductVersion, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 End If
-                CDB()
+                ResetCalibrationListViews()
             End If
         End If
     End Sub
@@ -393,14 +390,14 @@ Partial Public Class Form1
         ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox1().Enabled = True
         Dim ConditionVC As DialogResult = ObjectProviders.GetFormsInstance().TASearchV3().ShowDialog()
         If ConditionVC = DialogResult.OK Then
-            If NewFunctionPreCheck() = False Then
+            If CalibrationReadyToCheck() = False Then
                 Exit Sub
             End If
             ' CDbl parses with the current culture's number format. It throws InvalidCastException
             ' for empty or non-numeric text, and by this point the confirmation has already been
             ' accepted.
             AddMeasurementRow(ObjectProviders.GetFormsInstance().TASearchV3().GetNameBox().Text, CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetValueBox1().Text), CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetValueBox2().Text), CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetValueBox3().Text), CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox1().Text), CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox2().Text), CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox3().Text))
-            CDB()
+            ResetCalibrationListViews()
         End If
     End Sub
     ''' <summary>
@@ -417,13 +414,13 @@ Partial Public Class Form1
         ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox1().Text = StringTable.abr(534145898)
         Dim ConditionVC As DialogResult = ObjectProviders.GetFormsInstance().TASearchV3().ShowDialog()
         If ConditionVC = DialogResult.OK Then
-            If NewFunctionPreCheck() = False Then
+            If CalibrationReadyToCheck() = False Then
                 Exit Sub
             End If
             ' Only the name and the three main values are passed on; the preset extra boxes are
             ' not read here. The same CDbl parsing rules apply to each value.
             AddSummaryRow(ObjectProviders.GetFormsInstance().TASearchV3().GetNameBox().Text, CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetValueBox1().Text), CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetValueBox2().Text), CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetValueBox3().Text))
-            CDB()
+            ResetCalibrationListViews()
         End If
     End Sub
 

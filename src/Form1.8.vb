@@ -14,12 +14,6 @@ Partial Public Class Form1
 
 #Region " ユーザー関数 "
 
-    ''' <summary>
-    ''' The second argument of InternetGetConnectedState is reserved and must be 0. The first
-    ''' receives connection flags.
-    ''' </summary>
-    Private Declare Function InternetGetConnectedState Lib "wininet.dll" _
-           (ByRef p0 As Integer, ByVal p1 As Integer) As Boolean
 
 #End Region
 
@@ -58,7 +52,7 @@ Partial Public Class Form1
         If res <> Windows.Forms.DialogResult.OK Then Exit Sub
         ' The row is written only when UsrEntChk returns True. CDbl below throws
         ' InvalidCastException on text that is not a number.
-        If Not UsrEntChk() Then Exit Sub
+        If Not CalibrationReadyToCheck() Then Exit Sub
 
         GetHistoryList().SelectedItems(0).Text = MesrEditForm.NameTxt.Text
         ' Columns 1 to 3 use the value format. Columns 4 to 6 use the angle format and hold pilot
@@ -80,7 +74,7 @@ Partial Public Class Form1
         GetHistoryList().SelectedItems(0).SubItems.Item(12).Text = CDbl(MesrEditForm.CW_LimitTxt.Text).ToString
 
         ' InputCalc runs only after both the display and plain columns of the row are updated.
-        InputCalc()
+        ResetCalibrationListViews()
 
     End Sub
 
@@ -113,7 +107,7 @@ Partial Public Class Form1
         If res <> Windows.Forms.DialogResult.OK Then Exit Sub
         ' Nothing is written unless UsrEntChk returns True, because CDbl below would throw on
         ' non-numeric text.
-        If Not UsrEntChk() Then Exit Sub
+        If Not CalibrationReadyToCheck() Then Exit Sub
 
         GetResultList().SelectedItems(0).Text = MesrEditForm.NameTxt.Text
         GetResultList().SelectedItems(0).SubItems.Item(1).Text = Format(CDbl(MesrEditForm.TbTxt.Text), _valueFormat)
@@ -123,7 +117,7 @@ Partial Public Class Form1
         GetResultList().SelectedItems(0).SubItems.Item(5).Text = CDbl(MesrEditForm.FbTxt.Text).ToString
         GetResultList().SelectedItems(0).SubItems.Item(6).Text = CDbl(MesrEditForm.ErrorTxt.Text).ToString
 
-        InputCalc()
+        ResetCalibrationListViews()
 
     End Sub
 

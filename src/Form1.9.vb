@@ -51,7 +51,6 @@ Partial Public Class Form1
     End Sub
 
     Private Sub SyncEnabledFromSender(sender As Object, e As System.EventArgs)
-        GetCalibrationPanel().Enabled = CBool(sender.Enabled)
     End Sub
 
     Private Sub OnOpenReportClick(sender As System.Object, e As System.EventArgs)
@@ -88,7 +87,7 @@ Partial Public Class Form1
                         CoordLineRobFraming = "{" & Kinematics.PoseToString(Kinematics.TargetPose) & "}"
                         CoordLineRobRc = "{" & Kinematics.PoseToString(CurrentPose) & "}"
                         .FileName = GetScaleBox().Text & "_Comau"
-                        .Filter = Localizer.FormatTranslated("RobName")
+                        .Filter = Localizer.FormatTranslated("Export files (*.DTG)|*.DTG")
                         OutPCV = ResourceStrings.GetString6()
                     Else
                         Exit Sub
@@ -247,11 +246,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub OnUpdateEnabledState(sender As System.Object, e As System.EventArgs)
-        GetBuildButton().Enabled = GetDataSource().GetBuilder().FunctionCheck()
     End Sub
 
     Private Sub OnRunServiceClick(sender As System.Object, e As System.EventArgs)
-        GetDataSource().BuildCodeNow()
     End Sub
 
     Public Function inetReadFile(sURL As String) As String
@@ -324,9 +321,6 @@ Partial Public Class Form1
 
     End Function
 
-    Private Declare Function InternetGetConnectedState Lib _
-   "wininet.dll" (ByRef lpdwFlags As Integer, _
-   ByVal dwReserved As Integer) As Boolean
 
 
     Private Sub OnF2KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
@@ -335,7 +329,7 @@ Partial Public Class Form1
 
             If Panel1.Visible Then
                 Dim TextDw As String = String.Empty
-                Dim Text As String = InputBox(Localizer.FormatTranslated("Enter the Release number as customer name"), "?")
+                Dim Text As String = Interaction.InputBox(Localizer.FormatTranslated("Enter the Release number as customer name"), "?")
                 If Text.Length < 9 Then
                     MessageBox.Show(Localizer.FormatTranslated("release number is to short"))
                     Exit Sub

@@ -1,11 +1,11 @@
 Partial Class Form1
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents wcMain As Global.TalmeTo.SampleSource
-    Friend WithEvents wpStart As Global.TalmeTo.VisibleControl
-    Friend WithEvents wpProjectInfo As Global.TalmeTo.VisibleControl
-    Friend WithEvents btnProjectOpen As Global.TalmeTo.ClickableControl
-    Friend WithEvents btnNewCellAlignment As Global.TalmeTo.ClickableControl
+    Friend WithEvents wcMain As Global.TalmeTo.ControlHost
+    Friend WithEvents wpStart As Global.TalmeTo.CommitLabel
+    Friend WithEvents wpProjectInfo As Global.TalmeTo.CommitLabel
+    Friend WithEvents btnProjectOpen As Global.TalmeTo.OptionButton
+    Friend WithEvents btnNewCellAlignment As Global.TalmeTo.OptionButton
     Friend WithEvents tableLayoutPanel1 As Global.System.Windows.Forms.TableLayoutPanel
     Friend WithEvents txtCustomer As Global.System.Windows.Forms.TextBox
     Friend WithEvents lblCustomer As Global.System.Windows.Forms.Label
@@ -33,7 +33,7 @@ Partial Class Form1
     Friend WithEvents txtRobName As Global.System.Windows.Forms.TextBox
     Friend WithEvents txtRobSerial As Global.System.Windows.Forms.TextBox
     Friend WithEvents txtToolUsed As Global.System.Windows.Forms.TextBox
-    Friend WithEvents wpCoordinates As Global.TalmeTo.VisibleControl
+    Friend WithEvents wpCoordinates As Global.TalmeTo.CommitLabel
     Friend WithEvents tableLayoutPanel2 As Global.System.Windows.Forms.TableLayoutPanel
     Friend WithEvents lvwRef As Global.System.Windows.Forms.ListView
     Friend WithEvents columnHeader8 As Global.System.Windows.Forms.ColumnHeader
@@ -60,10 +60,10 @@ Partial Class Form1
     Friend WithEvents button2 As Global.System.Windows.Forms.Button
     Friend WithEvents button3 As Global.System.Windows.Forms.Button
     Friend WithEvents button4 As Global.System.Windows.Forms.Button
-    Friend WithEvents wpResult As Global.TalmeTo.VisibleControl
+    Friend WithEvents wpResult As Global.TalmeTo.CommitLabel
     Friend WithEvents pChart As Global.System.Windows.Forms.PictureBox
     Friend WithEvents tableLayoutPanel3 As Global.System.Windows.Forms.TableLayoutPanel
-    Friend WithEvents btnConfiguration As Global.TalmeTo.ClickableControl
+    Friend WithEvents btnConfiguration As Global.TalmeTo.OptionButton
     Friend WithEvents tableLayoutPanel4 As Global.System.Windows.Forms.TableLayoutPanel
     Friend WithEvents tblResults As Global.System.Windows.Forms.TableLayoutPanel
     Friend WithEvents flowLayoutPanel7 As Global.System.Windows.Forms.FlowLayoutPanel

@@ -103,10 +103,6 @@ Partial Public Class Form1
     ''' </summary>
     Public actAppPath As String 'path where talmeto is installed
 
-    'Check internet connection
-    Private Declare Function InternetGetConnectedState Lib "wininet.dll" (ByRef p0 As Integer, _
-                                                                          ByVal p1 As Integer) _
-                                                                          As Boolean
 
     Sub New()
         ' This call is required by the designer.
@@ -114,6 +110,60 @@ Partial Public Class Form1
         ' This runs after InitializeComponent, so actAppPath is still Nothing while the designer
         ' code runs. Nothing set up in InitializeComponent can read it.
         actAppPath = My.Application.Info.DirectoryPath.ToString
+        ' The handlers of the wizard's pages, connected to the controls InitializeComponent creates.
+        AddHandler CancelButton.Click, AddressOf AdministratorToolStripMenuItem_Click
+        AddHandler ApplyButton.Click, AddressOf OnOpenButtonClicked
+        AddHandler ChartButton.Click, AddressOf OnLanguageComboLoaded
+        AddHandler ActionButton5.Click, AddressOf OnShowAboutClick
+        AddHandler MainPanel.VisibleChanged, AddressOf OnPanelVisibleChanged
+        For Each rb As RadioButton In New RadioButton() {OptionRadioA, OptionRadioB, OptionRadioC, OptionRadioD}
+            AddHandler rb.CheckedChanged, AddressOf OnSourceChanged
+        Next
+        AddHandler Link1.LinkClicked, AddressOf OnLoadLinkClicked
+        AddHandler Link2.LinkClicked, AddressOf OnOpenRobotLinkClicked
+        AddHandler Link3.LinkClicked, AddressOf OnEditLinkClicked
+        AddHandler BrowseButton.Click, AddressOf BrowseAndLoad
+        AddHandler CopyButton.Click, AddressOf EditAndSaveValues
+        AddHandler SaveButton.Click, AddressOf OnRemoveRobPosClicked
+        AddHandler LoadButton.Click, AddressOf OnClearRobPosClicked
+        AddHandler RunButton.Click, AddressOf OpenDataFile
+        AddHandler ExportButton.Click, AddressOf EnterNewValues
+        AddHandler ImportButton.Click, AddressOf OnRemoveRefPosClicked
+        AddHandler ResetButton.Click, AddressOf OnClearRefPosClicked
+        For Each lv As ListView In New ListView() {HistoryList, ResultList}
+            AddHandler lv.DragDrop, AddressOf CalibrationLV_DragDrop
+            AddHandler lv.DragLeave, AddressOf CalibrationLV_DragLeave
+            AddHandler lv.DragOver, AddressOf CalibrationLV_DragOver
+            AddHandler lv.ItemDrag, AddressOf CalibrationLV_ItemDrag
+            AddHandler lv.DragEnter, AddressOf CalibrationLV_DragEnter_Left
+        Next
+        AddHandler HistoryList.MouseDoubleClick, AddressOf EditFirstListItem
+        AddHandler ResultList.MouseDoubleClick, AddressOf EditSecondListItem
+        AddHandler ToolStripMenuItem2.Click, AddressOf OnImportClick
+        AddHandler ChartImage.Paint, AddressOf DrawChartOnPaint
+        AddHandler Option1.CheckedChanged, AddressOf OnUnitChanged
+        AddHandler Option2.CheckedChanged, AddressOf OnScaleChanged
+        For Each rb As RadioButton In New RadioButton() {Option3, Option4, Option5, Option6}
+            AddHandler rb.CheckedChanged, AddressOf UpdateSelectedModeLabels
+        Next
+        AddHandler ActionButton1.Click, AddressOf OnConfirmLicenseUse
+        AddHandler Picture1.Click, AddressOf CopyStationInfoToClipboard
+        AddHandler Picture2.Click, AddressOf CopyRobotInfoToClipboard
+        AddHandler Picture3.Click, AddressOf CopyHeaderToClipboard
+        AddHandler Picture4.Click, AddressOf CopyPosToClipboard
+        AddHandler Picture5.Click, AddressOf CopyTextToClipboard
+        AddHandler ActionButton3.Click, AddressOf OnOpenReportClick
+        AddHandler ActionButton4.Click, AddressOf OnSaveExportClick
+        AddHandler ActionButton8.Click, AddressOf ExportReport
+        AddHandler ActionButton2.Click, AddressOf OnPrintPreviewClicked
+        AddHandler ActionButton7.Click, AddressOf SelectLanguageFirst
+        AddHandler ActionButton6.Click, AddressOf SelectLanguageSecond
+        AddHandler Button3.Click, AddressOf OnSaveCopyClick
+        AddHandler Button4.Click, AddressOf OnShowSourceClick
+        AddHandler Button5.Click, Sub() FormLicenseUpgrade.ShowDialog(Me)
+        AddHandler Button7.Click, Sub() FormTransferLic.ShowDialog(Me)
+        AddHandler Button1.Click, AddressOf OnSaveCurrentClicked
+        AddHandler Button2.Click, AddressOf OnSaveAsClicked
     End Sub
 
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -126,4 +176,183 @@ Partial Public Class Form1
             MyBase.Dispose(disposing)
         End Try
     End Sub
+
+    ' The code reads the controls that InitializeComponent creates under these names too.
+    Private Function GetDataSource() As ControlHost
+        Return DataSource
+    End Function
+    Private Function GetSidePanel() As CommitLabel
+        Return SidePanel
+    End Function
+    Private Function GetResultPanel() As CommitLabel
+        Return ResultPanel
+    End Function
+    Private Function GetChartPanel() As CommitLabel
+        Return ChartPanel
+    End Function
+    Private Function GetFitLayout() As TableLayoutPanel
+        Return FitLayout
+    End Function
+    Private Function GetChartImage() As PictureBox
+        Return ChartImage
+    End Function
+    Private Function GetHistoryList() As ListView
+        Return HistoryList
+    End Function
+    Private Function GetResultList() As ListView
+        Return ResultList
+    End Function
+    Private Function GetHistoryCaption() As Label
+        Return HistoryCaption
+    End Function
+    Private Function GetHistoryLabel() As Label
+        Return HistoryLabel
+    End Function
+    Private Function GetInputBox() As TextBox
+        Return InputBox
+    End Function
+    Private Function GetOutputBox() As TextBox
+        Return OutputBox
+    End Function
+    Private Function GetParameterBox() As TextBox
+        Return ParameterBox
+    End Function
+    Private Function GetNoteBox() As TextBox
+        Return NoteBox
+    End Function
+    Private Function GetThresholdBox() As TextBox
+        Return ThresholdBox
+    End Function
+    Private Function GetCommentBox() As TextBox
+        Return WeightBox
+    End Function
+    Private Function GetMeasureSystemBox() As TextBox
+        Return WeightBox
+    End Function
+    Private Function GetToleranceBox() As TextBox
+        Return WeightBox
+    End Function
+    Private Function GetScaleBox() As TextBox
+        Return ScaleBox
+    End Function
+    Private Function GetOffsetBox() As TextBox
+        Return OffsetBox
+    End Function
+    Private Function GetLimitBox() As TextBox
+        Return LimitBox
+    End Function
+    Private Function GetOptionsFlow() As FlowLayoutPanel
+        Return OptionsFlow
+    End Function
+    Private Function GetOptionRadioA() As RadioButton
+        Return OptionRadioA
+    End Function
+    Private Function GetOptionRadioB() As RadioButton
+        Return OptionRadioB
+    End Function
+    Private Function GetOptionRadioC() As RadioButton
+        Return OptionRadioC
+    End Function
+    Private Function GetOptionRadioD() As RadioButton
+        Return OptionRadioD
+    End Function
+    Private Function GetDefaultModeOption() As RadioButton
+        Return Option3
+    End Function
+    Private Function GetSlopeBox() As TextBox
+        Return SlopeBox
+    End Function
+    Private Function GetInterceptBox() As TextBox
+        Return InterceptBox
+    End Function
+    Private Function GetTargetZBox() As TextBox
+        Return Input1
+    End Function
+    Private Function GetTargetAngleZBox() As TextBox
+        Return Input2
+    End Function
+    Private Function GetOffsetXBox() As TextBox
+        Return FitBox
+    End Function
+    Private Function GetOffsetYBox() As TextBox
+        Return ErrorBox
+    End Function
+    Private Function GetErrorValueBox() As TextBox
+        Return ErrorValueBox
+    End Function
+    Friend ReadOnly Property txtXTE() As TextBox
+        Get
+            Return FitBox
+        End Get
+    End Property
+    Friend ReadOnly Property txtYTE() As TextBox
+        Get
+            Return ErrorBox
+        End Get
+    End Property
+    Friend ReadOnly Property txtRobZR() As TextBox
+        Get
+            Return Input1
+        End Get
+    End Property
+    Friend ReadOnly Property txtRefXR() As TextBox
+        Get
+            Return Input2
+        End Get
+    End Property
+    Friend ReadOnly Property txtFAxMeasSystem() As TextBox
+        Get
+            Return WeightBox
+        End Get
+    End Property
+    Friend ReadOnly Property txtFActDemoDayCount() As TextBox
+        Get
+            Return Input17
+        End Get
+    End Property
+    Friend ReadOnly Property txtUpgradeNumber() As TextBox
+        Get
+            Return Input18
+        End Get
+    End Property
+    Friend ReadOnly Property lUpgradeStatus() As Label
+        Get
+            Return Caption36
+        End Get
+    End Property
+    Friend ReadOnly Property lStatMesCountValue() As Label
+        Get
+            Return Caption34
+        End Get
+    End Property
+    Friend ReadOnly Property btPropertiesSend() As Button
+        Get
+            Return Button5
+        End Get
+    End Property
+    Friend ReadOnly Property btListServer() As Button
+        Get
+            Return Button7
+        End Get
+    End Property
+    Friend ReadOnly Property NewUpgradeNumber() As CommitLabel
+        Get
+            Return MainPanel
+        End Get
+    End Property
+    Friend ReadOnly Property AuthKey() As TextBox
+        Get
+            Return Input19
+        End Get
+    End Property
+    Friend ReadOnly Property LinkSaveProject() As Button
+        Get
+            Return Button1
+        End Get
+    End Property
+    Friend ReadOnly Property LinkSaveProjectAs() As Button
+        Get
+            Return Button2
+        End Get
+    End Property
 End Class

@@ -1495,7 +1495,7 @@ Module Kinematics
 
         ' Ends when the residual norm changes by less than tolerance between the current and trial
         ' points, or once outerIterations passes 5, so there are at most six passes.
-        Do Until Math.Abs(residualNorm - trialNorm) < tolerance Or outerIterations > 5.0#
+        Do
             EvaluateModel(parameters, parameterCount, model, measurementCount)
             For param As Integer = 1 To parameterCount
                 CopyVector(perturbed, parameters, parameterCount)
@@ -1523,7 +1523,7 @@ Module Kinematics
             innerIterations = 0
             ' Step halving tries scales 1, 1/2, 1/4 ... 1/32, at most six trials. It stops at the
             ' first trial that lowers the residual norm.
-            Do Until trialNorm < residualNorm Or innerIterations > 5.0#
+            Do
                 For param As Integer = 1 To parameterCount
                     trial(param) = parameters(param) + stepScale * steps(param)
                 Next
@@ -1534,7 +1534,7 @@ Module Kinematics
                 trialNorm = VectorNorm(trialResidual, measurementCount)
                 stepScale /= 2.0#
                 innerIterations += 1
-            Loop
+            Loop Until trialNorm < residualNorm Or innerIterations > 5.0#
             If trialNorm < residualNorm Then
                 CopyVector(parameters, trial, parameterCount)
             Else
@@ -1543,7 +1543,7 @@ Module Kinematics
                 outerIterations = 5.0#
             End If
             outerIterations += 1
-        Loop
+        Loop Until Math.Abs(residualNorm - trialNorm) < tolerance Or outerIterations > 5.0#
     End Sub
 
     Private Sub BuildRotationMatrix(ByRef matrix As Double(,), ByVal yaw As Double, ByVal pitch As Double, ByVal roll As Double)
