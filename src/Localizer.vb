@@ -296,7 +296,7 @@ Partial Module Localizer
     ''' The template is translated before it is formatted, so text must be the unformatted key, e.g.
     ''' "{0} did not fire".
     ''' </summary>
-    Public Function FormatTranslated(ByVal text As String, ByVal args As String()) As String
+    Public Function FormatTranslated(ByVal text As String, Optional ByVal args As String() = Nothing) As String
         ' A null array becomes a single empty argument, so {0} formats as empty. A template that
         ' uses {1} still needs two arguments, or String.Format throws FormatException.
         If args Is Nothing Then
@@ -305,6 +305,16 @@ Partial Module Localizer
 
         Return String.Format(Translate(text), args).Replace(StringTable.GetString(534130407), StringTable.GetString(534146657))
     End Function
+
+    ' Eng and Ger are the languages the settings and the language page choose; English and Spanish
+    ' are the ones the translation table holds.
+    Public Enum DisplayLanguage
+        Internal
+        English
+        Spanish
+        Eng
+        Ger
+    End Enum
 
     Private Structure TranslationEntry
         Dim Key As String

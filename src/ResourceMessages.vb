@@ -23,5 +23,32 @@ Partial Friend Module ResourceMessages
 
 #End Region
 
+#Region "Types"
+
+    ''' <summary>
+    ''' The messages of a resource of this program, looked up by the id's decimal text.
+    ''' </summary>
+    Public NotInheritable Class MessageTable
+        Private ReadOnly _resources As Resources.ResourceManager
+
+        Public Sub New(ByVal resourceName As String)
+            _resources = New Resources.ResourceManager(resourceName, GetType(MessageTable).Assembly)
+        End Sub
+
+        Public Function GetMessage(ByVal id As UInteger) As String
+            Return _resources.GetString(id.ToString(Globalization.CultureInfo.InvariantCulture))
+        End Function
+
+        Public Function GetMessage(ByVal id As UInteger, ByVal args As String()) As String
+            Return String.Format(GetMessage(id), args)
+        End Function
+    End Class
+
+    Public Enum MessageId As UInteger
+        None
+    End Enum
+
+#End Region
+
 End Module
 #End Region
