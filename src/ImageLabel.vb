@@ -58,7 +58,7 @@ Friend NotInheritable Class ImageLabel
             End If
             Dim imageBounds As Rectangle = ImageLabel.DeflateByPadding(MyBase.ClientRectangle, MyBase.Padding)
             If (Me.GetImage() IsNot Nothing) Then
-                MyBase.CalcImageRenderBounds(Me.GetImage(), imageBounds, MyBase.RtlTranslateAlignment(MyBase.ImageAlign))
+                imageBounds = MyBase.CalcImageRenderBounds(Me.GetImage(), imageBounds, MyBase.RtlTranslateAlignment(MyBase.ImageAlign))
                 If ((MyBase.ImageList IsNot Nothing) AndAlso (MyBase.ImageIndex = 0)) Then
                     If ((renderer IsNot Nothing) And (DesignModeCheck.ey(Me) = False) And ThemeSupport.rh()) Then
                         VisualStyleRendererExtensions.DrawImageListIcon(renderer, e.Graphics, imageBounds, MyBase.ImageList, MyBase.ImageIndex)
