@@ -24,6 +24,18 @@ Public Class FormLicenseUpgrade
     Public Shared sLicenses As String = String.Empty
     Public Shared sUpgradeId As String = String.Empty
 
+    Friend ReadOnly Property TxtDongleId As TextBox
+        Get
+            Return Me.TxtDongleNo
+        End Get
+    End Property
+
+    Friend ReadOnly Property TxtUpgradeCode As TextBox
+        Get
+            Return Me.TxtUpgradeId2
+        End Get
+    End Property
+
     Private Sub stopUpgrade(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnLuStartOffline1.Click
         WcLicenseUpgrade.ShowPage(WpLuOffline1, False)
         ' Restores the Next text that showWaitCursorLicUp replaces when the offline page's link is

@@ -18,7 +18,7 @@ Public Class FormTransferLic
         ElseIf ValidateUPg1(CInt(txtDongleSn.Text), txtUpgradeId.Text) = False Then
             MessageBox.Show(Localizer.Translate("Указанный Upgrade ID не подходит для серийного номера"), Localizer.Translate("Перенос лицензии"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
-        ElseIf MainForm.Lic.DecreaseCounter(3) = False Then
+        ElseIf Form1.Lic.DecreaseCounter(3) = False Then
             MessageBox.Show(Localizer.Translate("В лицензии не осталось счетчиков для переноса"), Localizer.Translate("Перенос лицензии"), MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Exit Sub
         End If

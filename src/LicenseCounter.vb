@@ -11,6 +11,14 @@ Public Class LicenseCounter
         Public Event DongleHasChanged As DongleStateHandler
 
         Public Delegate Sub DongleStateHandler(id As Integer, count As Integer, guid As String)
+
+        Friend Sub Read(ByVal slot As Integer, ByVal count As Integer, ByVal upgradePrefix As String)
+            If slot = _slot AndAlso count = _count AndAlso upgradePrefix = _upgradePrefix Then Return
+            _slot = slot
+            _count = count
+            _upgradePrefix = upgradePrefix
+            RaiseEvent DongleHasChanged(slot, count, upgradePrefix)
+        End Sub
     End Class
 
     Public Delegate Sub DongleChangedHandler(id As Integer, count As Integer, guid As String)
@@ -21,6 +29,36 @@ Public Class LicenseCounter
 
     Public Event DongleHasChanged As DongleChangedHandler
 
+    Public Sub New()
+        ' _slot -1 reads as changed, so the first reading is reported.
+        Dongle = New DongleInfo With {._slot = -1}
+        Dim monitor As New System.Threading.Thread(AddressOf WatchDongle)
+        monitor.IsBackground = True
+        monitor.Start()
+    End Sub
+
+    Private Sub WatchDongle()
+        Do
+            Try
+                ' Readings start once a handler listens, so the first one is not lost.
+                If DongleHasChangedEvent IsNot Nothing Then
+                    Dim serial As UInteger
+                    Dim upgrade As UInteger
+                    Dim count As Integer
+                    Dim upgradePrefix As String = String.Empty
+                    If Not IsTimerHidden() OrElse NativeMethods.qx(MI, serial) <> 0 Then
+                        serial = 0
+                    Else
+                        count = ValidateUPg(serial)
+                        If NativeMethods.qy(MI, 0, upgrade) = 0 Then upgradePrefix = upgrade.ToString()
+                    End If
+                    Dongle.Read(CInt(serial), count, upgradePrefix)
+                End If
+            Catch
+            End Try
+            System.Threading.Thread.Sleep(1000)
+        Loop
+    End Sub
 
     Private Function IsTimerHidden() As Object
         Try
