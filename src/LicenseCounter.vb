@@ -32,6 +32,8 @@ Public Class LicenseCounter
     Public Sub New()
         ' _slot -1 reads as changed, so the first reading is reported.
         Dongle = New DongleInfo With {._slot = -1}
+        ' The device handle, 1 as LicenseManager uses.
+        MI = 1UI
         Dim monitor As New System.Threading.Thread(AddressOf WatchDongle)
         monitor.IsBackground = True
         monitor.Start()
