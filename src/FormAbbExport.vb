@@ -16,4 +16,24 @@ Public Class FormAbbExport
         Me.Close()
     End Sub
 
+    Friend Function GetLblDescription() As Label
+        Return lblDescription
+    End Function
+
+    Friend Function GetBtnAddOk() As Button
+        Return btnAddOk
+    End Function
+
+    Friend Function GetBtnAddCancel() As Button
+        Return btnAddCancel
+    End Function
+
+    Friend Function GetTxtBase() As TextBox
+        Return txtBase
+    End Function
+
+    Friend Function GetTxtTool() As TextBox
+        Return txtTool
+    End Function
+
 End Class
