@@ -12,6 +12,12 @@ Friend NotInheritable Class OptionButton
 
 #Region "Fields"
 
+    Public Enum OptionState
+        Normal
+        Elevated
+        Highlighted
+    End Enum
+
     Private m_state As OptionState
 
     Private m_active As Boolean
@@ -20,7 +26,7 @@ Friend NotInheritable Class OptionButton
     Private m_foreColor As Color
     Private m_foreColor2 As Color
 
-    Private m_text As String
+    Private m_text As String = String.Empty
     Private m_description As String
 
     Private m_clickHandler As EventHandler
@@ -131,6 +137,24 @@ Friend NotInheritable Class OptionButton
             End If
 
             Me.m_text = value
+        End Set
+    End Property
+
+    Public Property Description() As String
+        Get
+            Return Me.GetDescription()
+        End Get
+        Set(ByVal value As String)
+            Me.SetDescription(value)
+        End Set
+    End Property
+
+    Public Property State() As OptionState
+        Get
+            Return Me.GetState()
+        End Get
+        Set(ByVal value As OptionState)
+            Me.SetState(value)
         End Set
     End Property
 
