@@ -6,6 +6,7 @@ Public Class ControlTests
             Dim b As New OptionButton()
             b.Text = "Open"
             b.Description = "Open a project"
+            b.FlatStyle = FlatStyle.System
             b.State = OptionButton.OptionState.Highlighted
             Dim clicks As Integer = 0
             Dim sender As Object = Nothing
