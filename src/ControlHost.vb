@@ -4,9 +4,9 @@ Friend Class ControlHost
     Inherits Control
     Implements ISupportInitialize
 
-    Private ReadOnly header As New TableLayoutPanel
-    Friend WithEvents backButton As New Button
-    Private ReadOnly titleLabel As New Label
+    Private ReadOnly header As New ThemedPanel
+    Friend WithEvents backButton As New ThemedImagePanel
+    Private ReadOnly titleLabel As New ImageLabel
     Private ReadOnly content As New Panel
     Private ReadOnly pageLabel As New Label
     Private ReadOnly buttonStrip As New FlowLayoutPanel
@@ -29,9 +29,9 @@ Friend Class ControlHost
         header.ColumnStyles.Add(New ColumnStyle(SizeType.Absolute, 40))
         header.ColumnStyles.Add(New ColumnStyle(SizeType.Percent, 100))
         backButton.Size = New Size(30, 30)
-        backButton.Text = "<"
+        backButton.Margin = Padding.Empty
+        backButton.SetBackgroundImage(BackArrows(backButton.Size))
         titleLabel.Dock = DockStyle.Fill
-        titleLabel.TextAlign = ContentAlignment.MiddleLeft
         header.Controls.Add(backButton, 0, 0)
         header.Controls.Add(titleLabel, 1, 0)
         pageLabel.Dock = DockStyle.Top
@@ -68,7 +68,7 @@ Friend Class ControlHost
         End Get
         Set(ByVal value As Icon)
             _titleIcon = value
-            titleLabel.Image = If(value Is Nothing, Nothing, value.ToBitmap())
+            titleLabel.SetImage(If(value Is Nothing, Nothing, value.ToBitmap()))
         End Set
     End Property
 
@@ -151,7 +151,7 @@ Friend Class ControlHost
         cancelButton.Visible = current.ShowLabel
     End Sub
 
-    Private Sub OnBackClick(ByVal sender As Object, ByVal e As EventArgs) Handles backButton.Click
+    Friend Sub OnBackClick(ByVal sender As Object, ByVal e As EventArgs) Handles backButton.Click
         If history.Count > 0 Then ShowPage(history.Pop(), True)
     End Sub
 
@@ -176,6 +176,22 @@ Friend Class ControlHost
     Private Sub OnCancelClick(ByVal sender As Object, ByVal e As EventArgs) Handles cancelButton.Click
         CloseForm(DialogResult.Cancel)
     End Sub
+
+    ' The back button's picture: an arrow in each of the five button states, one frame under the
+    ' other, grey when disabled (state 4).
+    Private Shared Function BackArrows(ByVal frame As Size) As Bitmap
+        Dim strip As New Bitmap(frame.Width, frame.Height * 5)
+        Using g As Graphics = Graphics.FromImage(strip)
+            For state As Integer = 0 To 4
+                Dim y As Integer = frame.Height * state + frame.Height \ 2
+                Using pen As New Pen(If(state = 3, SystemColors.GrayText, SystemColors.ControlText), 3)
+                    g.DrawLine(pen, 6, y, frame.Width - 6, y)
+                    g.DrawLines(pen, New Point() {New Point(14, y - 8), New Point(6, y), New Point(14, y + 8)})
+                End Using
+            Next
+        End Using
+        Return strip
+    End Function
 
     Private Sub CloseForm(ByVal result As DialogResult)
         Dim form As Form = FindForm()

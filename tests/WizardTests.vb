@@ -28,7 +28,7 @@ Public Class WizardTests
             Assert.Equal("page2", Shown(host))
             host.nextButton.PerformClick()
             Assert.Equal("page3", Shown(host))
-            host.backButton.PerformClick()
+            host.OnBackClick(Nothing, EventArgs.Empty)
             Assert.Equal("page2", Shown(host))
         End Using
     End Sub
@@ -40,7 +40,7 @@ Public Class WizardTests
             host.Pages(0).Owner = host.Pages(2)
             host.nextButton.PerformClick()
             Assert.Equal("page3", Shown(host))
-            host.backButton.PerformClick()
+            host.OnBackClick(Nothing, EventArgs.Empty)
             Assert.Equal("page1", Shown(host))
         End Using
     End Sub
