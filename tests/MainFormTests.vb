@@ -1,0 +1,23 @@
+Imports System.IO
+Imports System.Reflection
+
+Public Class MainFormTests
+
+    <Fact>
+    Public Sub FirstStartOpensOnTheLanguagePage()
+        Dim form As New Form1
+        Dim settingsFile As String = CStr(GetType(Form1).GetField("_licenseFilePath", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(form))
+        Dim kept As String = settingsFile & ".kept"
+        If File.Exists(settingsFile) Then File.Move(settingsFile, kept)
+        Try
+            form.Show()
+            Application.DoEvents()
+            Assert.True(form.MarkerView2.Visible)
+            Assert.False(form.MainPanel.Visible)
+        Finally
+            form.Dispose()
+            If File.Exists(kept) Then File.Move(kept, settingsFile)
+        End Try
+    End Sub
+
+End Class
