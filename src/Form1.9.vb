@@ -220,7 +220,7 @@ Partial Public Class Form1
         Try
             Dim SaveCode As New SaveFileDialog
             With SaveCode
-                .Filter = Localizer.Translate("exportCode")
+                .Filter = Localizer.Translate("Log files (*.*)|*.*")
                 .FilterIndex = 0
                 .InitialDirectory = 0
                 .Title = Localizer.Translate("codeSave")
