@@ -628,7 +628,7 @@ Partial Public Class Form1
         Me.OptionRadioA.Size = New System.Drawing.Size(55, 19)
         Me.OptionRadioA.TabIndex = 0
         Me.OptionRadioA.TabStop = True
-        Me.OptionRadioA.Text = "积压"
+        Me.OptionRadioA.Text = "A"
         Me.OptionRadioA.UseVisualStyleBackColor = True
         '
         'OptionRadioB
@@ -640,7 +640,7 @@ Partial Public Class Form1
         Me.OptionRadioB.Size = New System.Drawing.Size(47, 19)
         Me.OptionRadioB.TabIndex = 1
         Me.OptionRadioB.TabStop = True
-        Me.OptionRadioB.Text = "损坏"
+        Me.OptionRadioB.Text = "B"
         Me.OptionRadioB.UseVisualStyleBackColor = True
         '
         'OptionRadioD
@@ -652,7 +652,7 @@ Partial Public Class Form1
         Me.OptionRadioD.Size = New System.Drawing.Size(64, 19)
         Me.OptionRadioD.TabIndex = 3
         Me.OptionRadioD.TabStop = True
-        Me.OptionRadioD.Text = "已报废"
+        Me.OptionRadioD.Text = "D"
         Me.OptionRadioD.UseVisualStyleBackColor = True
         '
         'OptionRadioC
@@ -664,7 +664,7 @@ Partial Public Class Form1
         Me.OptionRadioC.Size = New System.Drawing.Size(57, 19)
         Me.OptionRadioC.TabIndex = 2
         Me.OptionRadioC.TabStop = True
-        Me.OptionRadioC.Text = "等待定"
+        Me.OptionRadioC.Text = "C"
         Me.OptionRadioC.UseVisualStyleBackColor = True
         '
         'OptionCaption
