@@ -281,7 +281,7 @@ Partial Public Class Form1
         e.Graphics.DrawString(Input10().Text, SFont, NBrush, x + 605, y - SFont.GetHeight)
         y = y + 40
         ' The second row repeats the first row's labels and offsets, taking its values from the
-        ' slope, intercept and Input16, 17, 3 and 4 boxes.
+        ' slope, intercept and Input1, 2, 3 and 4 boxes.
         e.Graphics.DrawString(StringTable.abr(534146497), BFont, EBrush, x, y - BFont.GetHeight)
         e.Graphics.DrawString(StringTable.abr(534146438), BFont, EBrush, x + 80, y - BFont.GetHeight)
         e.Graphics.DrawString(GetSlopeBox().Text, SFont, NBrush, x + 100, y - SFont.GetHeight)
