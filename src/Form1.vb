@@ -110,7 +110,6 @@ Partial Public Class Form1
         ' This runs after InitializeComponent, so actAppPath is still Nothing while the designer
         ' code runs. Nothing set up in InitializeComponent can read it.
         actAppPath = My.Application.Info.DirectoryPath.ToString
-        btnSave = Button1 : btnSaveAs = Button2 : coordLabel = Caption35
         ' The handlers of the wizard's pages, connected to the controls InitializeComponent creates.
         AddHandler CancelButton.Click, AddressOf AdministratorToolStripMenuItem_Click
         AddHandler ApplyButton.Click, AddressOf OnOpenButtonClicked
