@@ -959,7 +959,7 @@ Partial Public Class Form1
         Me.HistoryLabel.Name = "HistoryLabel"
         Me.HistoryLabel.Size = New System.Drawing.Size(173, 15)
         Me.HistoryLabel.TabIndex = 1
-        Me.HistoryLabel.Text = "计划内物料列表（双击添加）："
+        Me.HistoryLabel.Text = "计划内物料列表（双击添加）：" & StringTable.abr(534144533)
         '
         'HistoryCaption
         '
@@ -968,7 +968,7 @@ Partial Public Class Form1
         Me.HistoryCaption.Name = "HistoryCaption"
         Me.HistoryCaption.Size = New System.Drawing.Size(90, 15)
         Me.HistoryCaption.TabIndex = 0
-        Me.HistoryCaption.Text = "已选物料列表："
+        Me.HistoryCaption.Text = "已选物料列表：" & StringTable.abr(534144533)
         '
         'ToolFlow
         '

@@ -10,7 +10,11 @@ Partial Public Class Form1
     Friend WithEvents testMenuItem As ToolStripMenuItem
     Friend WithEvents testMenuItem1 As ToolStripMenuItem
     Friend WithEvents backButton As Button
-    Friend WithEvents coordLabel As Label
+    Friend ReadOnly Property coordLabel As Label
+        Get
+            Return Caption35
+        End Get
+    End Property
 
 
 #Region " Control Events "

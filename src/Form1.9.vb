@@ -51,7 +51,12 @@ Partial Public Class Form1
     End Sub
 
     Private Sub SyncEnabledFromSender(sender As Object, e As System.EventArgs)
+        GetCalibrationPanel().Enabled = CBool(sender.Enabled)
     End Sub
+
+    Private Function GetCalibrationPanel() As ToolStripMenuItem
+        Return ToolStripMenuItem2
+    End Function
 
     Private Sub OnOpenReportClick(sender As System.Object, e As System.EventArgs)
         Call SaveProject(ReportPath)

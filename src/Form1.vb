@@ -140,6 +140,7 @@ Partial Public Class Form1
         AddHandler HistoryList.MouseDoubleClick, AddressOf EditFirstListItem
         AddHandler ResultList.MouseDoubleClick, AddressOf EditSecondListItem
         AddHandler ToolStripMenuItem2.Click, AddressOf OnImportClick
+        AddHandler ResultPanel.VisibleChanged, AddressOf SyncEnabledFromSender
         AddHandler ChartImage.Paint, AddressOf DrawChartOnPaint
         AddHandler Option1.CheckedChanged, AddressOf OnUnitChanged
         AddHandler Option2.CheckedChanged, AddressOf OnScaleChanged

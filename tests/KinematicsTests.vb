@@ -35,8 +35,9 @@ Public Class KinematicsTests
     <Fact>
     Public Sub RefinementLowersTheErrorOfNoisyPoints()
         Fit(0.5)
-        ' Each point is off by at most 0.87 (0.5 on each axis); a fit through all six stays below it.
-        Assert.True(Kinematics.MaxPositionError < 0.87, "max error " & Kinematics.MaxPositionError)
+        ' Each point is off by at most 0.5 on each axis. The rough three-point frame leaves 0.83 on
+        ' these points; the refined fit through all six, 0.48.
+        Assert.True(Kinematics.MaxPositionError < 0.6, "max error " & Kinematics.MaxPositionError)
     End Sub
 
 End Class
