@@ -10,11 +10,7 @@ Partial Public Class Form1
     Friend WithEvents testMenuItem As ToolStripMenuItem
     Friend WithEvents testMenuItem1 As ToolStripMenuItem
     Friend WithEvents backButton As Button
-    Friend ReadOnly Property coordLabel As Label
-        Get
-            Return Caption35
-        End Get
-    End Property
+    Friend WithEvents coordLabel As Label
 
 
 #Region " Control Events "
@@ -389,7 +385,7 @@ Partial Public Class Form1
             Next
 
             Dim alignment As New RefreshCallback(AddressOf RunAlignment)
-            ' RunAlignment runs on a thread-pool thread. OnAsyncCompletedA is called on that
+            ' RunAlignment runs on a thread-pool thread. UpdateDisplayOnUiThread is called on that
             ' thread when it ends.
             alignment.BeginInvoke(New AsyncCallback(AddressOf UpdateDisplayOnUiThread), Nothing)
         End If
