@@ -11,14 +11,11 @@ Public Class ProjectFileTests
         GetType(Form1).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, value)
     End Sub
 
-    ' Creates and shows Form1 as the program does. The list captions carry the hidden marker
-    ' (534144533) that the list check cuts them at, as the program's own captions do.
+    ' Creates and shows Form1 as the program does.
     Private Shared Function NewForm() As Form1
         Dim f As New Form1
         f.Show()
         Application.DoEvents()
-        f.HistoryCaption.Text = "0" & StringTable.abr(534144533)
-        f.HistoryLabel.Text = "0" & StringTable.abr(534144533)
         Return f
     End Function
 

@@ -11,11 +11,6 @@ Public Class ResultsTests
         Dim f As Form1 = DirectCast(CallByName(forms, "Form1", CallType.Get), Form1)
         f.Show()
         Application.DoEvents()
-        ' The list captions carry the count marker (hidden string) as translated captions would, and
-        ' coordLabel is the mismatch label; the coordinates page's issue joins these in the program.
-        f.HistoryCaption.Text = StringTable.abr(534144533)
-        f.HistoryLabel.Text = StringTable.abr(534144533)
-        f.coordLabel = f.Caption35
         Dim pts(,) As Double = {{100, 200, 300}, {600, 210, 320}, {120, 700, 330}, {130, 220, 800}, {500, 600, 700}}
         For i As Integer = 0 To 4
             Run(f, "AddMeasurementRow", "P" & i, pts(i, 0), pts(i, 1), pts(i, 2), 10.0 + i, 20.0, 30.0)
