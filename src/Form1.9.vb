@@ -54,10 +54,6 @@ Partial Public Class Form1
         GetCalibrationPanel().Enabled = CBool(sender.Enabled)
     End Sub
 
-    Private Function GetCalibrationPanel() As ToolStripMenuItem
-        Return ToolStripMenuItem2
-    End Function
-
     Private Sub OnOpenReportClick(sender As System.Object, e As System.EventArgs)
         Call SaveProject(ReportPath)
     End Sub

@@ -285,6 +285,9 @@ Partial Public Class Form1
     Private Function GetErrorValueBox() As TextBox
         Return ErrorValueBox
     End Function
+    Private Function GetCalibrationPanel() As ToolStripMenuItem
+        Return ToolStripMenuItem2
+    End Function
     Friend ReadOnly Property txtXTE() As TextBox
         Get
             Return FitBox

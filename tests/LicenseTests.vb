@@ -16,8 +16,7 @@ Public Class LicenseTests
     <Fact>
     Public Sub OfflineUpgradeCodeIsRefused()
         ' Form1's Load gives its default instance a LicenseCounter; the forms read it from there.
-        Dim forms As Object = GetType(Form1).Assembly.GetType("TalmeTo.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
-        DirectCast(CallByName(forms, "Form1", CallType.Get), Form1).Lic = New LicenseCounter
+        ObjectProviders.GetFormsInstance().Form1.Lic = New LicenseCounter
         Using f As New FormLicenseUpgrade
             f.Show()
             Application.DoEvents()

@@ -7,8 +7,7 @@ Public Class ResultsTests
     ' The program's main form (My.Forms.Form1), shown, with a fit of five points done the way the
     ' coordinates page does it: rows added, then ResetCalibrationListViews.
     Private Shared Function ShowFitted() As Form1
-        Dim forms As Object = GetType(Form1).Assembly.GetType("TalmeTo.My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
-        Dim f As Form1 = DirectCast(CallByName(forms, "Form1", CallType.Get), Form1)
+        Dim f As Form1 = ObjectProviders.GetFormsInstance().Form1
         f.Show()
         Application.DoEvents()
         Dim pts(,) As Double = {{100, 200, 300}, {600, 210, 320}, {120, 700, 330}, {130, 220, 800}, {500, 600, 700}}
