@@ -115,9 +115,8 @@ Partial Public Class Form1
             _meanDeviation.W = _meanDeviation.W / Kinematics.LinkCount
             _meanDeviation.X = _meanDeviation.X / Kinematics.LinkCount
             _meanDeviation.Y = _meanDeviation.Y / Kinematics.LinkCount
-            RobotSamples(CInt(_slotUnits(1))) = _meanDeviation
-            ' The second pass computes mean, maximum and minimum over RobotSamples as they stand
-            ' now.
+            RobotSamples(0) = _meanDeviation
+            ' The second pass computes mean, maximum and minimum over the points' own deviations.
             _meanDeviation.Z = 0
             _meanDeviation.W = 0
             _meanDeviation.X = 0

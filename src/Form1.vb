@@ -165,6 +165,7 @@ Partial Public Class Form1
         AddHandler Button7.Click, Sub() FormTransferLic.ShowDialog(Me)
         AddHandler Button1.Click, AddressOf OnSaveCurrentClicked
         AddHandler Button2.Click, AddressOf OnSaveAsClicked
+        AddHandler Button6.Click, Sub() Close()
         ' The save buttons and the mismatch message under the names ResetProject and the list check use.
         btnSave = Button1
         btnSaveAs = Button2

@@ -5,7 +5,7 @@ Friend Module ResourceStrings
     End Function
 
     Friend Function GetString3() As String
-        Return "MODULE ExportName" & vbCrLf & "  ExportKonstantenSet := ExportDestanteTRF;" & vbCrLf & "  ExportConstRC := ExportTRF;" & vbCrLf & "ENDMODULE" & vbCrLf
+        Return "MODULE ExportName" & vbCrLf & "  ExportKonstantenSet := ExportTRF;" & vbCrLf & "  ExportConstRC := ExportDestanteTRF;" & vbCrLf & "ENDMODULE" & vbCrLf
     End Function
 
     Friend Function GetString5() As String

@@ -20,33 +20,62 @@ Public Class PointsTests
         Return file
     End Function
 
+    Private Shared ReadOnly Frame As New Kinematics.Pose With {.PositionX = 1200, .PositionY = -350, .PositionZ = 640, .AngleX = 30, .AngleY = -12, .AngleZ = 7}
+
+    ' Adds five robot rows and their reference rows, the references moved by noise, and waits
+    ' for the fit that the list check starts.
+    Private Shared Sub AddPointsAndFit(ByVal f As Form1, ByVal noise As Double(,))
+        Dim refs As Double(,) = {{100, 50, 20}, {700, 80, 30}, {150, 600, 40}, {120, 90, 500}, {500, 450, 300}}
+        For i As Integer = 0 To 4
+            Dim reference As New Kinematics.Pose With {.PositionX = refs(i, 0), .PositionY = refs(i, 1), .PositionZ = refs(i, 2)}
+            ' The robot rows turn the tool differently at each point, so the tool offset search
+            ' finds no offset and the fit gives back the frame.
+            Dim robot As Kinematics.Pose = Kinematics.ComposePoses(Frame, reference)
+            Run(f, "AddMeasurementRow", "P" & i, robot.PositionX, robot.PositionY, robot.PositionZ, i * 10.0, -i * 5.0, i * 15.0)
+            Run(f, "AddSummaryRow", "R" & i, reference.PositionX + noise(i, 0), reference.PositionY + noise(i, 1), reference.PositionZ + noise(i, 2))
+        Next
+        Run(f, "ResetCalibrationListViews")
+        Dim until As Date = Now.AddSeconds(60)
+        Do While f.Input5.Text = String.Empty AndAlso Now < until
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+
     <Fact>
     Public Sub MatchingListsRunTheFitIntoTheResultBoxes()
-        Dim frame As New Kinematics.Pose With {.PositionX = 1200, .PositionY = -350, .PositionZ = 640, .AngleX = 30, .AngleY = -12, .AngleZ = 7}
         Dim f As Form1 = ShowPointsPage()
         Try
-            Dim refs As Double(,) = {{100, 50, 20}, {700, 80, 30}, {150, 600, 40}, {120, 90, 500}, {500, 450, 300}}
-            For i As Integer = 0 To 4
-                Dim reference As New Kinematics.Pose With {.PositionX = refs(i, 0), .PositionY = refs(i, 1), .PositionZ = refs(i, 2)}
-                ' The robot rows turn the tool differently at each point, so the tool offset search
-                ' finds no offset and the fit gives back the frame.
-                Dim robot As Kinematics.Pose = Kinematics.ComposePoses(frame, reference)
-                Run(f, "AddMeasurementRow", "P" & i, robot.PositionX, robot.PositionY, robot.PositionZ, i * 10.0, -i * 5.0, i * 15.0)
-                Run(f, "AddSummaryRow", "R" & i, reference.PositionX, reference.PositionY, reference.PositionZ)
-            Next
-            Run(f, "ResetCalibrationListViews")
-            Dim until As Date = Now.AddSeconds(60)
-            Do While f.Input5.Text = String.Empty AndAlso Now < until
-                Application.DoEvents()
-                Threading.Thread.Sleep(20)
-            Loop
+            AddPointsAndFit(f, New Double(4, 2) {})
             Assert.False(f.Caption35.Visible)
             Assert.True(f.ResultPanel.pp())
             Assert.NotEqual(String.Empty, f.Input5.Text)
-            Assert.Equal(frame.PositionX, Kinematics.TargetPose.PositionX, 1)
-            Assert.Equal(frame.PositionZ, Kinematics.TargetPose.PositionZ, 1)
+            Assert.Equal(Frame.PositionX, Kinematics.TargetPose.PositionX, 1)
+            Assert.Equal(Frame.PositionZ, Kinematics.TargetPose.PositionZ, 1)
             ' The angle box shows the fitted angle through the hidden angle format.
-            Assert.Equal(frame.AngleZ.ToString(StringTable.GetString(534138820)), f.Input2.Text)
+            Assert.Equal(Frame.AngleZ.ToString(StringTable.GetString(534138820)), f.Input2.Text)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub EachPointKeepsItsOwnErrorAndTheMeanIsTheirs()
+        Dim f As Form1 = ShowPointsPage()
+        Try
+            AddPointsAndFit(f, {{0.05, -0.02, 0.01}, {-0.03, 0.04, 0}, {0.02, 0.03, -0.05}, {0, -0.04, 0.03}, {-0.05, 0.01, 0.02}})
+            Dim field = Function(name As String) GetType(Form1).GetField(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(f)
+            Dim samples = DirectCast(field("RobotSamples"), Kinematics.Quaternion())
+            Dim slots = DirectCast(field("_slotUnits"), String())
+            Dim sum As Double = 0
+            For i As Integer = 1 To 5
+                ' The i-th chosen point: its nominal and its measured point brought through the fit.
+                Dim own As Double = Kinematics.PositionDistance(Kinematics.DhParams(i), Kinematics.JointPoses(i))
+                Assert.Equal(own, samples(CInt(slots(i))).Z, 9)
+                sum += own
+            Next
+            Assert.NotEqual(sum / 5, samples(CInt(slots(1))).Z, 9)
+            Assert.Equal(sum / 5, DirectCast(field("_meanDeviation"), Kinematics.Quaternion).Z, 9)
         Finally
             f.Dispose()
         End Try

@@ -83,8 +83,9 @@ Public Class ProjectFileTests
                 CType(d, FormComauExport).TxtTool.Value = 4
                 d.AcceptButton.PerformClick()
             ElseIf TypeOf d Is FormAbbExport Then
-                CType(d, FormAbbExport).GetTxtBase().Text = "wobj1"
-                CType(d, FormAbbExport).GetTxtTool().Text = "tool1"
+                ' txtBase stands beside "Tool:", txtTool beside "Base".
+                CType(d, FormAbbExport).GetTxtBase().Text = "tool1"
+                CType(d, FormAbbExport).GetTxtTool().Text = "wobj1"
                 d.AcceptButton.PerformClick()
             ElseIf d.GetType().Name = "DialogForm" AndAlso d.Visible Then
                 d.AcceptButton.PerformClick()
@@ -125,8 +126,8 @@ Public Class ProjectFileTests
                                  File.ReadAllText(IO.Path.Combine(dir, files(0))))
                 Case "B"
                     Assert.Equal({"R1_ABB.MOD"}, files)
-                    Assert.Equal("MODULE R1_ABB" & nl & "  wobj1 := " & Kinematics.QuaternionPoseToString(Kinematics.ToQuaternionPose(target)) & ";" & nl &
-                                 "  tool1 := " & Kinematics.QuaternionPoseToString(Kinematics.ToQuaternionPose(tool)) & ";" & nl & "ENDMODULE" & nl,
+                    Assert.Equal("MODULE R1_ABB" & nl & "  tool1 := " & Kinematics.QuaternionPoseToString(Kinematics.ToQuaternionPose(tool)) & ";" & nl &
+                                 "  wobj1 := " & Kinematics.QuaternionPoseToString(Kinematics.ToQuaternionPose(target)) & ";" & nl & "ENDMODULE" & nl,
                                  File.ReadAllText(IO.Path.Combine(dir, files(0))))
                 Case "D"
                     Dim lf As String = StringTable.GetString(534138843), af As String = StringTable.GetString(534138867)
