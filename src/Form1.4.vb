@@ -23,10 +23,10 @@ Partial Public Class Form1
             For i = 1 To Kinematics.LinkCount
                 mini = 0
                 For j = 1 To Kinematics.LinkCount
-                    ' A point is considered only if its X, Y and Z all differ from StartPose.
+                    ' A point is skipped only if its X, Y and Z all equal StartPose's.
                     ' Points already taken are overwritten with StartPose below, and this check
                     ' keeps them out.
-                    If Not Kinematics.JointPoses(j).PositionX = Kinematics.StartPose.PositionX And Not Kinematics.JointPoses(j).PositionY = Kinematics.StartPose.PositionY And Not Kinematics.JointPoses(j).PositionZ = Kinematics.StartPose.PositionZ Then
+                    If Not Kinematics.JointPoses(j).PositionX = Kinematics.StartPose.PositionX Or Not Kinematics.JointPoses(j).PositionY = Kinematics.StartPose.PositionY Or Not Kinematics.JointPoses(j).PositionZ = Kinematics.StartPose.PositionZ Then
                         DTemp = Kinematics.PositionDistance(Kinematics.JointPoses(j), naheliegend)
                         ' The test is strictly greater, so the farthest point wins and ties keep
                         ' the lower index. If no point qualifies, minid keeps its value from the

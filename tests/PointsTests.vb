@@ -31,6 +31,11 @@ Public Class PointsTests
             ' The robot rows turn the tool differently at each point, so the tool offset search
             ' finds no offset and the fit gives back the frame.
             Dim robot As Kinematics.Pose = Kinematics.ComposePoses(Frame, reference)
+            If i = 0 Then
+                ' The first robot point lies straight in front of the robot: its Y is exactly 0.
+                robot.PositionY = 0
+                reference = Kinematics.ComposePoses(Kinematics.InversePose(Frame), robot)
+            End If
             Run(f, "AddMeasurementRow", "P" & i, robot.PositionX, robot.PositionY, robot.PositionZ, i * 10.0, -i * 5.0, i * 15.0)
             Run(f, "AddSummaryRow", "R" & i, reference.PositionX + noise(i, 0), reference.PositionY + noise(i, 1), reference.PositionZ + noise(i, 2))
         Next
