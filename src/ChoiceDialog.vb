@@ -77,10 +77,13 @@ Friend NotInheritable Class ChoiceDialog
     ''' </summary>
     Public Sub SetOptions(ByVal options As List(Of OptionButton))
 
-        For Each oldOption As OptionButton In Me.m_options
-            oldOption.RemoveClickHandler(AddressOf OptionButtonClickedHandler)
-            Me.Controls.Remove(oldOption)
-        Next
+        ' m_options is Nothing after an earlier SetOptions(Nothing).
+        If (Me.m_options IsNot Nothing) Then
+            For Each oldOption As OptionButton In Me.m_options
+                oldOption.RemoveClickHandler(AddressOf OptionButtonClickedHandler)
+                Me.Controls.Remove(oldOption)
+            Next
+        End If
 
         Me.m_options = options
         If (Me.m_options Is Nothing OrElse Me.m_options.Count = 0) Then Return
@@ -191,10 +194,12 @@ Friend NotInheritable Class ChoiceDialog
 
     Protected Overrides Sub OnClosed(ByVal e As System.EventArgs)
         ' AddressOf builds a new delegate each time, but Delegate.Remove matches on target and
-        ' method, so the handlers added in SetOptions are found.
-        For Each optionButton As OptionButton In Me.m_options
-            optionButton.RemoveClickHandler(AddressOf OptionButtonClickedHandler)
-        Next
+        ' method, so the handlers added in SetOptions are found. SetOptions accepts Nothing.
+        If (Me.m_options IsNot Nothing) Then
+            For Each optionButton As OptionButton In Me.m_options
+                optionButton.RemoveClickHandler(AddressOf OptionButtonClickedHandler)
+            Next
+        End If
 
         MyBase.OnClosed(e)
     End Sub
@@ -219,6 +224,9 @@ Friend NotInheritable Class ChoiceDialog
     End Sub
 
     Private Sub ChoiceDialogSetActive(ByVal active As Boolean)
+        ' SetOptions accepts Nothing, which leaves no buttons to update.
+        If (Me.m_options Is Nothing) Then Return
+
         For Each optionButton As OptionButton In Me.m_options
             optionButton.SetHovered(active)
         Next

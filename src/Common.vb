@@ -120,8 +120,10 @@ Imports System.ComponentModel
         If Me._img IsNot Nothing Then
             g.DrawImage(Me._img, Me.Bounds, r, GraphicsUnit.Pixel)
         Else
+            ' r is the frame's place in the image strip, not on the control, so the fill covers the
+            ' client area itself.
             Using b As Brush = New SolidBrush(Me.BackColor)
-                g.FillRectangle(b, r)
+                g.FillRectangle(b, Me.ClientRectangle)
             End Using
         End If
     End Sub
@@ -660,12 +662,13 @@ ErrorHandler:
                 If Mid(r1, 1, 1) = "-" Then
 
                     'check if less than length -1 for negs
+                    ' Padded to the column width like a positive value, so every entry takes the
+                    ' same width and the columns line up.
                     Dim nLen As Long = Len(r1)
                     If LengthHolder(c) >= nLen Then
                         For l As Integer = 1 To CInt(LengthHolder(c) - nLen)
                             tStr += " "
                         Next l
-                        tStr += vbTab
                     End If
                 Else
                     'positive

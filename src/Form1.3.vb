@@ -221,6 +221,7 @@ Partial Public Class Form1
 
         g.DrawString(Localizer.FormatTranslated(StringTable.abr(534145010), New String() {Kinematics.MaxDimension.ToString}), Me.Font, Brushes.Gray, CInt(lvListView.Width / 2 - (WidthAidPosition / 2)), CInt(lvListView.Height / 2 + 46))
 
+        g.Dispose()
         lvListView.BackgroundImage = Bmp
     End Sub
 
@@ -250,6 +251,8 @@ Partial Public Class Form1
         GetHistoryLabel.Text = StringTable.abr(534145005) & GetResultList.Items.Count &
             GetHistoryLabel.Text.Substring(GetHistoryLabel.Text.IndexOf(StringTable.abr(534144533)))
 
+        If GetHistoryList.BackgroundImage IsNot Nothing Then GetHistoryList.BackgroundImage.Dispose()
+        If GetResultList.BackgroundImage IsNot Nothing Then GetResultList.BackgroundImage.Dispose()
         GetHistoryList.BackgroundImage = Nothing
         GetResultList.BackgroundImage = Nothing
 

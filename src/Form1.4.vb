@@ -161,7 +161,7 @@ Partial Public Class Form1
             _isFitting = False
         End Try
     End Sub
-    Public Sub BuildRotationMatrix(ByVal A As Double, ByRef B As Double, ByRef C As Double)
+    Public Function BuildRotationMatrix(ByVal A As Double, ByRef B As Double, ByRef C As Double) As Double(,)
         Dim Qra(3, 3) As Double
 
         Dim ca As Double = System.Math.Cos(A)
@@ -188,7 +188,8 @@ Partial Public Class Form1
         Qra(1, 3) = (ca * sb * cc) + (sa * sc)
         Qra(2, 3) = (sa * sb * cc) - (ca * sc)
         Qra(3, 3) = cb * cc
-    End Sub
+        Return Qra
+    End Function
     'Grafische und numerische Tabellen Ausgabe
     'Graphische und Numerische Werte Auswertung
     Private Sub UpdateDisplay()

@@ -124,43 +124,43 @@ Partial Public Class Form1
                         ' The pose is reset at each "*OBS" line, so any field missing from a block
                         ' keeps its StartPose value.
                         tmpPos = Kinematics.StartPose
-                        tmpLineNo = Convert.ToInt32(strL.Substring(2, strL.IndexOf("|") - 2))
+                        tmpLineNo = Convert.ToInt32(strL.Substring(4, strL.IndexOf("|") - 4))
                     End If
                     If startextendeddata Then
                         If strL.Contains("Delta X") Then
                             Dim tmpStr As String = strL.Replace(",", String.Empty)
                             Dim firstcomma As Integer = tmpStr.IndexOf(vbTab) + 1
-                            Dim secondcomma As Integer = tmpStr.IndexOf(",", firstcomma) - 1
+                            Dim secondcomma As Integer = strL.IndexOf(",", firstcomma) - 1
                             tmpPos.PositionX = Convert.ToDouble(tmpStr.Substring(firstcomma, secondcomma - firstcomma).Trim.Replace(StringTable.abr(534144289), Kinematics.DecimalSeparator))
                         End If
                         If strL.Contains("Delta Y") Then
                             Dim tmpStr As String = strL.Replace(",", String.Empty)
                             Dim firstcomma As Integer = tmpStr.IndexOf(vbTab) + 1
-                            Dim secondcomma As Integer = tmpStr.IndexOf(",", firstcomma) - 1
+                            Dim secondcomma As Integer = strL.IndexOf(",", firstcomma) - 1
                             tmpPos.PositionY = Convert.ToDouble(tmpStr.Substring(firstcomma, secondcomma - firstcomma).Trim.Replace(StringTable.abr(534144289), Kinematics.DecimalSeparator))
                         End If
                         If strL.Contains("Delta Z") Then
                             Dim tmpStr As String = strL.Replace(",", String.Empty)
                             Dim firstcomma As Integer = tmpStr.IndexOf(vbTab) + 1
-                            Dim secondcomma As Integer = tmpStr.IndexOf(",", firstcomma) - 1
+                            Dim secondcomma As Integer = strL.IndexOf(",", firstcomma) - 1
                             tmpPos.PositionZ = Convert.ToDouble(tmpStr.Substring(firstcomma, secondcomma - firstcomma).Trim.Replace(StringTable.abr(534144289), Kinematics.DecimalSeparator))
                         End If
                         If strL.Contains("Az Error") Then
                             Dim tmpStr As String = strL.Replace(",", String.Empty)
                             Dim firstcomma As Integer = tmpStr.IndexOf(vbTab) + 1
-                            Dim secondcomma As Integer = tmpStr.IndexOf(",", firstcomma) - 1
+                            Dim secondcomma As Integer = strL.IndexOf(",", firstcomma) - 1
                             tmpPos.AngleZ = Convert.ToDouble(tmpStr.Substring(firstcomma, secondcomma - firstcomma).Trim.Replace(StringTable.abr(534144289), Kinematics.DecimalSeparator))
                         End If
                         If strL.Contains("El Error") Then
                             Dim tmpStr As String = strL.Replace(",", String.Empty)
                             Dim firstcomma As Integer = tmpStr.IndexOf(vbTab) + 1
-                            Dim secondcomma As Integer = tmpStr.IndexOf(",", firstcomma) - 1
+                            Dim secondcomma As Integer = strL.IndexOf(",", firstcomma) - 1
                             tmpPos.AngleY = Convert.ToDouble(tmpStr.Substring(firstcomma, secondcomma - firstcomma).Trim.Replace(StringTable.abr(534144289), Kinematics.DecimalSeparator))
                         End If
                         If strL.Contains("Roll Error") Then
                             Dim tmpStr As String = strL.Replace(",", String.Empty)
                             Dim firstcomma As Integer = tmpStr.IndexOf(vbTab) + 1
-                            Dim secondcomma As Integer = tmpStr.IndexOf(",", firstcomma) - 1
+                            Dim secondcomma As Integer = strL.IndexOf(",", firstcomma) - 1
                             tmpPos.AngleX = Convert.ToDouble(tmpStr.Substring(firstcomma, secondcomma - firstcomma).Trim.Replace(StringTable.abr(534144289), Kinematics.DecimalSeparator))
 
                             ' A row is added only when the "Roll Error" line is read. That line
@@ -367,6 +367,9 @@ Partial Public Class Form1
             e.DrawPath(New Pen(tgrpX, 1), cpY)
             e.DrawPath(New Pen(tgrpY, 1), cpZ)
         End If
+        For Each chartTool As IDisposable In New IDisposable() {tgrp, tgr, tgrpX, tgrpY, cp, cpX, cpY, cpZ}
+            chartTool.Dispose()
+        Next
     End Sub
     Private Sub UpdateSelectedModeLabels()
         'Refresh the Result Form 

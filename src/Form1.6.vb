@@ -38,6 +38,7 @@ Partial Public Class Form1
             ReadObject = bf.Deserialize(r)
             ReadList = CType(ReadObject, List(Of ProjectInfo))
         Catch ex As Exception
+            Throw
 
         Finally
             r.Close()
@@ -97,9 +98,12 @@ Partial Public Class Form1
 
     Private Sub LoadProject(ByVal sFilePath As String)
 
+        Dim file As Stream = Nothing
         Try
-            Dim file As Stream = New FileStream(sFilePath, FileMode.Open)
+            file = New FileStream(sFilePath, FileMode.Open)
             Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
+            ' Only the types a project file holds are read.
+            bf.Binder = New ProjectBinder
             file = New System.IO.Compression.GZipStream(file, System.IO.Compression.CompressionMode.Decompress)
 
             Me.ProjectAct = CType(bf.Deserialize(file), Project)
@@ -142,6 +146,7 @@ Partial Public Class Form1
             Me.LinkSaveProjectAs.Enabled = True
 
         Catch ex As Exception
+            If file IsNot Nothing Then file.Close()
             ResetProject()
             MessageBox.Show(My.Resources.str77, Me.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
@@ -150,13 +155,14 @@ Partial Public Class Form1
 
     Private Sub SaveProject(ByVal sFilePath As String)
 
+        Dim file As Stream = Nothing
         Try
             If sFilePath.StartsWith(My.Resources.str83) Then
                 BrowseSaveProject()
                 Exit Sub
             End If
 
-            Dim file As Stream = New FileStream(sFilePath, FileMode.OpenOrCreate)
+            file = New FileStream(sFilePath, FileMode.Create)
             Dim bf As New System.Runtime.Serialization.Formatters.Binary.BinaryFormatter
             file = New System.IO.Compression.GZipStream(file, System.IO.Compression.CompressionMode.Compress)
 
@@ -208,6 +214,7 @@ Partial Public Class Form1
             Call UpdateTitle()
 
         Catch ex As Exception
+            If file IsNot Nothing Then file.Close()
             MessageBox.Show(My.Resources.str77, Me.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
@@ -500,8 +507,13 @@ Partial Public Class Form1
 
         Dim reader As New System.IO.StreamReader(Me._licenseFilePath)
         Dim _xs As New XmlSerializer(Me._appSettings.GetType)
-        Me._appSettings = CType(_xs.Deserialize(reader), Settings)
-        reader.Close()
+        Try
+            Me._appSettings = CType(_xs.Deserialize(reader), Settings)
+        Catch ex As InvalidOperationException
+            ' A file that can't be read leaves the defaults, as on a first start.
+        Finally
+            reader.Close()
+        End Try
 
     End Sub
 
@@ -628,5 +640,7 @@ Partial Public Class Form1
         pr.DefaultPageSettings.Margins = printMargins
         ppv.Document = pr
         ppv.ShowDialog(Me)
+        ppv.Dispose()
+        pr.Dispose()
     End Sub
 End Class

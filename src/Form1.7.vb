@@ -260,6 +260,8 @@ Partial Public Class Form1
         ' stretched onto the page.
         DrawChart(formGraphics, graphBitmap.Width, graphBitmap.Height)
         e.Graphics.DrawImage(graphBitmap, x + 20, y, PageAreaW - 20, 180)
+        formGraphics.Dispose()
+        graphBitmap.Dispose()
         x = PageAreaL
         ' This leaves 40 units below the 180-unit chart before the first table row.
         y = y + 220
@@ -315,6 +317,9 @@ Partial Public Class Form1
             e.Graphics.DrawString(Caption24().Text + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
         End If
         e.Graphics.DrawString(Input13().Text, SFont, NBrush, x + 80, y - SFont.GetHeight)
+        For Each printTool As IDisposable In New IDisposable() {HFont, NFont, BFont, SFont, POFont, NBrush, EBrush, ABrush, APen}
+            printTool.Dispose()
+        Next
     End Sub
     ''' <summary>
     ''' The filter follows the unit choice. With neither A nor B checked the filter stays unset, no

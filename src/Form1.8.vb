@@ -143,6 +143,7 @@ Partial Public Class Form1
                 ' order mark.
                 File.WriteAllText(saveDlg.FileName, BuildExportText())
             Catch ex As Exception
+                MessageBox.Show(ex.Message, Me.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             End Try
 
         End If

@@ -23,6 +23,8 @@ Partial Public Class Form1
             CoordArry = Split(Clipboard.GetText, Chr(13) + Chr(10))
             For Each FullCoordinate In CoordArry
                 If FullCoordinate = String.Empty Then Exit Sub
+                ' A row without angles gets none, not the previous row's.
+                RelativeCoordinates = New Kinematics.Pose
                 Dim SingleCoordinate() As String = Split(FullCoordinate, vbTab)
                 RelativeCoordinates.PositionX = CDbl(SingleCoordinate(1).Replace(".", Kinematics.DecimalSeparator))
                 RelativeCoordinates.PositionY = CDbl(SingleCoordinate(2).Replace(".", Kinematics.DecimalSeparator))
@@ -230,7 +232,8 @@ Partial Public Class Form1
                 If (.ShowDialog <> DialogResult.OK) Then Exit Sub
                 File.Copy(SourceFilePath, .FileName, True)
             End With
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -238,7 +241,8 @@ Partial Public Class Form1
         ' Zeige den Code an
         Try
             NeueNachricht("Original Code", "Original Code", "OriginalCode" + System.IO.File.ReadAllText(SourceFilePath))
-        Catch
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Me.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -385,6 +389,19 @@ Partial Public Class Form1
         Public RefPos As List(Of Form1.Coord)
         Public Result As Boolean
     End Structure
+
+    ' Opening a project reads only the types that SaveProject writes, so a file can't make the
+    ' formatter build any other type.
+    Private Class ProjectBinder
+        Inherits System.Runtime.Serialization.SerializationBinder
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            For Each projectType As Type In New Type() {GetType(Project), GetType(Coord), GetType(List(Of Coord))}
+                If projectType.FullName = typeName Then Return projectType
+            Next
+            Throw New System.Runtime.Serialization.SerializationException(typeName)
+        End Function
+    End Class
 
     Public Structure ProjectInfo
         Public Name As String

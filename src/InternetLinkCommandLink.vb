@@ -4,11 +4,20 @@ Imports System.Windows.Forms.VisualStyles
 
 #Region "*** T:SelectedObjectHandle ***"
 ''' <summary>
-''' Wraps a GDI object selected into a device context. Disposing it deletes the object. A zero
-''' hObject leaves the handle zero, so nothing is deleted.
+''' Wraps a GDI object selected into a device context. Disposing it selects the context's previous
+''' object back and then deletes this one, since GDI refuses to delete an object that is still
+''' selected. A zero hObject leaves the handle zero, so nothing is deleted. The context must outlive
+''' the wrapper.
 ''' </summary>
 Friend NotInheritable Class SelectedObjectHandle
     Inherits SafeHandle
+
+#Region "Fields"
+
+    Private ReadOnly m_hdc As IntPtr
+    Private ReadOnly m_previousObject As IntPtr
+
+#End Region
 
 #Region "Constructor & Destructor"
 
@@ -16,7 +25,8 @@ Friend NotInheritable Class SelectedObjectHandle
         MyBase.New(IntPtr.Zero, True)
         ' The object is selected before the handle is stored, so it is already in the context by
         ' the time the wrapper can be released.
-        NativeMethods2.SelectObject(hdc, hObject)
+        Me.m_hdc = hdc
+        Me.m_previousObject = NativeMethods2.SelectObject(hdc, hObject)
         MyBase.SetHandle(hObject)
     End Sub
 
@@ -48,6 +58,9 @@ Friend NotInheritable Class SelectedObjectHandle
 
     Protected Overrides Function ReleaseHandle() As Boolean
         If Not Me.IsInvalid Then
+            If Me.m_previousObject <> IntPtr.Zero Then
+                NativeMethods2.SelectObject(Me.m_hdc, Me.m_previousObject)
+            End If
             NativeMethods2.DeleteObject(Me.handle)
         End If
         Return True

@@ -16,8 +16,9 @@ Module ListViewDragReorder
     Private Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As Integer, ByVal msg As Integer, ByVal wParam As Integer, ByRef lParam As Object) As Integer
 
     Public Sub ReorderDroppedItems(ByVal e As ListView, ByVal i As System.Windows.Forms.DragEventArgs)
-        'If all is well...
-        If Not e.SelectedItems.Count = 0 Then
+        tmrLVScroll.Enabled = False
+        'If all is well... (a drop of other data, such as files, moves no item)
+        If Not e.SelectedItems.Count = 0 AndAlso i.Data.GetDataPresent(StringTable.abr(534129954)) Then
             'Locate the dragged item in the ListView based upon the
             'coordinates of the cursor relative to the ListView's workspace.
             Dim targetItem As ListViewItem = e.GetItemAt(e.PointToClient(New Point(i.X, i.Y)).X, e.PointToClient(New Point(i.X, i.Y)).Y)
@@ -139,7 +140,8 @@ Module ListViewDragReorder
             tmrLVScroll.Enabled = False
         End If
 
-        i.Effect = DragDropEffects.Move
+        ' Other data keeps the effect that DragEnter gave it.
+        If i.Data.GetDataPresent(StringTable.abr(534129954)) Then i.Effect = DragDropEffects.Move
 
         clientPoint.X = i.X
 
@@ -159,6 +161,9 @@ Module ListViewDragReorder
         Dim markerBrush As New SolidBrush(markerColor)
 
         If e.Items.Count = 0 Or dropTargetItem Is Nothing Then
+            g.Dispose()
+            markerPen.Dispose()
+            markerBrush.Dispose()
             Exit Sub
         ElseIf e.View = View.Details Or e.View = View.List Then
             With dropTargetItem
@@ -207,6 +212,9 @@ Module ListViewDragReorder
 
             End With
         End If
+        g.Dispose()
+        markerPen.Dispose()
+        markerBrush.Dispose()
 
         ' The repaint happens only when the target changes. It clears the old marker without
         ' flickering on every DragOver.
@@ -226,6 +234,7 @@ Module ListViewDragReorder
     End Sub
 
     Public Sub InvalidateView(ByVal e As ListView)
+        tmrLVScroll.Enabled = False
         e.Invalidate()
     End Sub
 

@@ -67,7 +67,7 @@ Partial Module Localizer
         addString("Switching to main menu page from new test page", "Switching to main menu page from new test page", "")
         addString("Completed switch to main menu page from new test page", "Completed switch to main menu page from new test page", "")
         addString("Switching to main menu page from options page", "Switching to main menu page from options page", "")
-        addString("Completed switch to main menu page from new test page.", "Completed switch to main menu page from options page", "")
+        addString("Completed switch to main menu page from options page", "Completed switch to main menu page from options page", "")
         addString("Beginning data acquisition for Level 1 Independence Test Component", "Beginning data acquisition for Level 1 Independence Test Component", "")
         addString("sending unlock command to arduino board with id of {0}, located in port {1}", "sending unlock command to arduino board with id of {0}, located in port {1}", "")
         addString("beginning record timing for task that was performed at {0}", "beginning record timing for task that was performed at {0}", "")
@@ -128,7 +128,8 @@ Partial Module Localizer
         Dim s As New TranslationEntry
         s.Key = internalEnglishString
         s.SecondaryText = spanish
-        s.PrimaryText = english
+        ' The English column is left empty where the key is the English text itself.
+        s.PrimaryText = If(english = String.Empty, internalEnglishString, english)
 
         strings.Add(s)
     End Sub

@@ -39,10 +39,14 @@ Friend NotInheritable Class OptionButton
 
         Me.InitializeComponent()
 
+        ' In both modes the button's own Click is forwarded to the handlers registered through
+        ' AddClickHandler, with this button as sender.
+        AddHandler Me.Click, AddressOf OnClickHandler
+
         If (ThemeSupport2.IsCommandLinkSupported()) Then
             Me.FlatStyle = System.Windows.Forms.FlatStyle.System
 
-            Me._descriptionLabel.Visible = False
+            Me._titleLabel.Visible = False
             Me._descriptionLabel.Visible = False
             Me._iconPictureBox.Visible = False
 
@@ -56,7 +60,6 @@ Friend NotInheritable Class OptionButton
             AddHandler Me._descriptionLabel.MouseLeave, AddressOf OnMouseLeaveHandler
             AddHandler Me._titleLabel.MouseLeave, AddressOf OnMouseLeaveHandler
             AddHandler Me._iconPictureBox.MouseLeave, AddressOf OnMouseLeaveHandler
-            AddHandler Me.Click, AddressOf OnClickHandler
             ' Child clicks go through MyBase.OnClick, which raises this button's Click.
             ' OnClickHandler then forwards it to the registered handlers with this button as
             ' sender.
@@ -200,9 +203,9 @@ Friend NotInheritable Class OptionButton
     End Function
 
     ''' <summary>
-    ''' Acts only when the state actually changes. In command-link mode only Elevated sends a
-    ''' message. The fallback picks the icon by state, and for Normal also by active; any other
-    ''' state clears the icon.
+    ''' Acts only when the state actually changes. In command-link mode the shield message is sent
+    ''' on every change, setting the shield for Elevated and clearing it otherwise. The fallback
+    ''' picks the icon by state, and for Normal also by active; any other state clears the icon.
     ''' </summary>
     Public Sub SetState(ByVal value As OptionState)
         Dim changed As Boolean = False
@@ -212,9 +215,9 @@ Friend NotInheritable Class OptionButton
         If (changed) Then
             If (ThemeSupport2.IsCommandLinkSupported()) Then
 
-                If (Me.m_state = OptionState.Elevated) Then
-                    ThemeSupport2.SendMessage(Me.Handle, 5644UI, 0, 1)
-                End If
+                ' BCM_SETSHIELD: lParam 1 shows the shield, 0 clears it again when the button
+                ' leaves Elevated.
+                ThemeSupport2.SendMessage(Me.Handle, 5644UI, 0, If(Me.m_state = OptionState.Elevated, 1, 0))
 
             Else
                 Me.FlatStyle = System.Windows.Forms.FlatStyle.Standard
@@ -359,7 +362,9 @@ Friend NotInheritable Class OptionButton
         End If
 
         If (brush Is Nothing) Then
-            e.Graphics.FillRectangle(New SolidBrush(Me.BackColor), Me.ClientRectangle)
+            Using backBrush As New SolidBrush(Me.BackColor)
+                e.Graphics.FillRectangle(backBrush, Me.ClientRectangle)
+            End Using
         Else
             e.Graphics.FillRectangle(brush, Me.ClientRectangle)
             brush.Dispose()

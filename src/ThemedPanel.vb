@@ -74,6 +74,9 @@ Friend NotInheritable Class ThemedPanel
     Private Sub HookFormEvents()
         Dim parentForm As System.Windows.Forms.Form = MyBase.FindForm()
         If ((parentForm IsNot Nothing) AndAlso Me.GetEventsEnabled()) Then
+            ' A recreated handle hooks the form again, so the earlier hooks go first.
+            RemoveHandler parentForm.Activated, AddressOf Me.OnFormActivated
+            RemoveHandler parentForm.Deactivate, AddressOf Me.OnFormDeactivate
             AddHandler parentForm.Activated, AddressOf Me.OnFormActivated
             AddHandler parentForm.Deactivate, AddressOf Me.OnFormDeactivate
         End If

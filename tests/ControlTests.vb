@@ -53,6 +53,41 @@ Public Class ControlTests
     End Sub
 
     <Fact>
+    Public Sub ChoiceDialogWithNoOptionsActivatesAndCloses()
+        Using d As New ChoiceDialog(Nothing)
+            d.Show()
+            Application.DoEvents()
+            ' A bare X server may not activate the window, so the activation change is raised directly.
+            For Each name As String In {"OnActivated", "OnDeactivate"}
+                GetType(Form).GetMethod(name, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(d, New Object() {EventArgs.Empty})
+            Next
+            d.SetOptions(Nothing)
+            d.Close()
+            Application.DoEvents()
+            Assert.Equal(DialogResult.Cancel, d.DialogResult)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ThemedImagePanelWithoutImageFillsItsFaceInEveryState()
+        Using f As New Form()
+            f.BackColor = Color.Blue
+            Dim p As New ThemedImagePanel()
+            p.Size = New Size(30, 20)
+            p.BackColor = Color.Red
+            f.Controls.Add(p)
+            ' Enabled False is the Disabled state (4), the strip's fourth frame.
+            For Each enabled As Boolean In New Boolean() {True, False}
+                p.Enabled = enabled
+                Using bmp As New Bitmap(p.Width, p.Height)
+                    p.DrawToBitmap(bmp, New Rectangle(0, 0, p.Width, p.Height))
+                    Assert.Equal(Color.Red.ToArgb(), bmp.GetPixel(p.Width \ 2, p.Height \ 2).ToArgb())
+                End Using
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ThemedControlsPaintOffWindows()
         Dim label As New ImageLabel()
         label.Text = "Title"

@@ -37,6 +37,10 @@ Public Class LocalizerTests
     Public Sub SpanishTranslatesPagesOptionButtonsAndLabels()
         Using form As Form = TranslateForm(Localizer.DisplayLanguage.Spanish)
             Assert.Equal("title|Iniciando Prueba|Iniciando Prueba|description|Iniciando Prueba|box", Texts(form))
+            ' English switches the Spanish texts back.
+            Localizer.CurrentLanguage = Localizer.DisplayLanguage.English
+            Localizer.TranslateControls(form, True)
+            Assert.Equal("title|Starting Test!|Starting Test!|description|Starting Test!|box", Texts(form))
         End Using
         Localizer.CurrentLanguage = Localizer.DisplayLanguage.Internal
     End Sub

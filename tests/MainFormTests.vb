@@ -14,8 +14,16 @@ Public Class MainFormTests
             Application.DoEvents()
             Assert.True(form.MarkerView2.Visible)
             Assert.False(form.MainPanel.Visible)
+            ' A settings file that can't be read starts the same way.
+            File.WriteAllText(settingsFile, "not a settings file")
+            Using second As New Form1
+                second.Show()
+                Application.DoEvents()
+                Assert.True(second.MarkerView2.Visible)
+            End Using
         Finally
             form.Dispose()
+            File.Delete(settingsFile)
             If File.Exists(kept) Then File.Move(kept, settingsFile)
         End Try
     End Sub

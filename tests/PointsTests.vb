@@ -151,6 +151,44 @@ Public Class PointsTests
     End Sub
 
     <Fact>
+    Public Sub MeasurementLogLoaderTakesEachObservationBlock()
+        Dim f As Form1 = ShowPointsPage()
+        Try
+            Dim block As Func(Of Integer, String, String) = Function(n, x) "*OBS" & n & "|" & vbCrLf & "Delta X" & vbTab & x & " ,mm" & vbCrLf & "Delta Y" & vbTab & "-2.5 ,mm" & vbCrLf &
+                "Delta Z" & vbTab & "3 ,mm" & vbCrLf & "Az Error" & vbTab & "0.1 ,deg" & vbCrLf & "El Error" & vbTab & "0.2 ,deg" & vbCrLf & "Roll Error" & vbTab & "0.3 ,deg" & vbCrLf
+            ' A failed import shows its error; the timer closes it.
+            Dim closer As New Timer With {.Interval = 200}
+            AddHandler closer.Tick, Sub() Application.OpenForms.Cast(Of Form)().Where(Function(d) d.GetType().Name = "MessageBoxForm").ToList().ForEach(Sub(d) d.Close())
+            closer.Start()
+            Run(f, "ImportMeasurementLog", TempFile("header" & vbCrLf & "*SUMMARY" & vbCrLf & block(12, "1.5") & "*SUMMARY" & vbCrLf & block(13, "4")))
+            closer.Dispose()
+            Assert.Equal({"*OBS12|", "*OBS13|"}, f.HistoryList.Items.Cast(Of ListViewItem).Select(Function(r) r.Text).ToArray())
+            Dim first As ListViewItem = f.HistoryList.Items(0)
+            Assert.Equal({"1.5", "-2.5", "3", "0.3", "0.2", "0.1"}, Enumerable.Range(7, 6).Select(Function(c) first.SubItems(c).Text.Replace(",", ".")).ToArray())
+            Assert.Equal("4", f.HistoryList.Items(1).SubItems(7).Text)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DroppedFileMovesNoListItem()
+        Dim f As Form1 = ShowPointsPage()
+        Try
+            For i As Integer = 0 To 2
+                Run(f, "AddSummaryRow", "R" & i, i * 100.0, 1.0, 1.0)
+            Next
+            f.ResultList.Items(0).Selected = True
+            Dim onLast As Point = f.ResultList.PointToScreen(f.ResultList.Items(2).Bounds.Location + New Size(2, 2))
+            Dim drop As New DataObject(DataFormats.FileDrop, New String() {TempFile("P1;1;2;3")})
+            Run(f, "CalibrationLV_DragDrop", f.ResultList, New DragEventArgs(drop, 0, onLast.X, onLast.Y, DragDropEffects.All, DragDropEffects.All))
+            Assert.Equal({"R0", "R1", "R2"}, f.ResultList.Items.Cast(Of ListViewItem).Select(Function(r) r.Text).ToArray())
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TabDelimitedLoaderDropsSpacesAndExtraFields()
         Dim f As Form1 = ShowPointsPage()
         Try

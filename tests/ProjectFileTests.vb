@@ -50,7 +50,10 @@ Public Class ProjectFileTests
             Run(f, "ResetCalibrationListViews")
             WaitForFit(f)
             target = Kinematics.TargetPose
+            ' The file held more than the project before: saving replaces all of it.
+            File.WriteAllBytes(path, New Byte(99999) {})
             Run(f, "SaveProject", path)
+            Assert.True(New FileInfo(path).Length < 100000)
             Assert.Equal("talmeto-roundtrip - " & f.ProductName & " " & f.ProductVersion, f.Text)
         Finally
             f.Dispose()
