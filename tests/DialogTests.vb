@@ -13,7 +13,7 @@ Public Class DialogTests
     Public Sub PointDialogReturnsTheEnteredPointUnderForm1sNames()
         Dim dialog As FormAdd = ObjectProviders.GetFormsInstance().TASearchV3()
         Try
-            ' As Form1.7 EnterNewValues prepares it: extra boxes locked and preset.
+            ' As EnterNewValues prepares it: extra boxes locked and preset.
             dialog.GetExtraBox1().Enabled = False
             dialog.GetExtraBox1().Text = "0"
             Dim result As DialogResult = ShowAndAccept(dialog, Sub()
