@@ -2,7 +2,7 @@ Imports System.ComponentModel
 
 #Region "CAP"
 <ToolboxBitmap(GetType(System.Windows.Forms.Button))> Friend NotInheritable Class ThemedImagePanel
-    Inherits Butte
+    Inherits ThemedButtonBase
     Private _img As Image
     Private _ThemeClass As String
     Private _tp As Integer

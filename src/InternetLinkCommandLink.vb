@@ -26,7 +26,7 @@ Friend NotInheritable Class SelectedObjectHandle
         ' The object is selected before the handle is stored, so it is already in the context by
         ' the time the wrapper can be released.
         Me.m_hdc = hdc
-        Me.m_previousObject = NativeMethods2.SelectObject(hdc, hObject)
+        Me.m_previousObject = GdiNativeMethods.SelectObject(hdc, hObject)
         MyBase.SetHandle(hObject)
     End Sub
 
@@ -59,9 +59,9 @@ Friend NotInheritable Class SelectedObjectHandle
     Protected Overrides Function ReleaseHandle() As Boolean
         If Not Me.IsInvalid Then
             If Me.m_previousObject <> IntPtr.Zero Then
-                NativeMethods2.SelectObject(Me.m_hdc, Me.m_previousObject)
+                GdiNativeMethods.SelectObject(Me.m_hdc, Me.m_previousObject)
             End If
-            NativeMethods2.DeleteObject(Me.handle)
+            GdiNativeMethods.DeleteObject(Me.handle)
         End If
         Return True
     End Function
@@ -83,7 +83,7 @@ Friend NotInheritable Class MemoryDeviceContextHandle
 
     Public Sub New(ByVal hdc As IntPtr)
         MyBase.New(IntPtr.Zero, True)
-        MyBase.SetHandle(NativeMethods2.CreateCompatibleDC(hdc))
+        MyBase.SetHandle(GdiNativeMethods.CreateCompatibleDC(hdc))
     End Sub
 
 #End Region
@@ -110,7 +110,7 @@ Friend NotInheritable Class MemoryDeviceContextHandle
 
     Protected Overrides Function ReleaseHandle() As Boolean
         If Not Me.IsInvalid Then
-            NativeMethods2.DeleteDC(Me.handle)
+            GdiNativeMethods.DeleteDC(Me.handle)
         End If
 
         Return True
@@ -242,12 +242,12 @@ Partial Friend Module VisualStyleRendererExtensions
         Using dc As New DeviceContextHandle(deviceContext)
             Using memoryDc As New MemoryDeviceContextHandle(dc)
                 Dim bitmapInfo As New Extent(bounds.Width, -bounds.Height)
-                Using bitmap As New SelectedObjectHandle(memoryDc, NativeMethods2.CreateDIBSection(dc, bitmapInfo, 0UI, 0, IntPtr.Zero, 0UI))
+                Using bitmap As New SelectedObjectHandle(memoryDc, GdiNativeMethods.CreateDIBSection(dc, bitmapInfo, 0UI, 0, IntPtr.Zero, 0UI))
                     callback.Invoke(memoryDc)
                     ' The copy must happen here, while the bitmap is still selected. The nested
                     ' Using blocks then free the bitmap, the memory context and the borrowed HDC,
                     ' in that order.
-                    NativeMethods2.BitBlt(dc, bounds.Left, bounds.Top, bounds.Width, bounds.Height, memoryDc, 0, 0, 13369376UI)
+                    GdiNativeMethods.BitBlt(dc, bounds.Left, bounds.Top, bounds.Width, bounds.Height, memoryDc, 0, 0, 13369376UI)
                 End Using
             End Using
         End Using

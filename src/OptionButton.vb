@@ -43,7 +43,7 @@ Friend NotInheritable Class OptionButton
         ' AddClickHandler, with this button as sender.
         AddHandler Me.Click, AddressOf OnClickHandler
 
-        If (ThemeSupport2.IsCommandLinkSupported()) Then
+        If (CommandLinkSupport.IsCommandLinkSupported()) Then
             Me.FlatStyle = System.Windows.Forms.FlatStyle.System
 
             Me._titleLabel.Visible = False
@@ -111,7 +111,7 @@ Friend NotInheritable Class OptionButton
     Protected Overrides ReadOnly Property CreateParams() As System.Windows.Forms.CreateParams
         Get
             Dim baseParams As System.Windows.Forms.CreateParams = MyBase.CreateParams
-            If (ThemeSupport2.IsCommandLinkSupported()) Then
+            If (CommandLinkSupport.IsCommandLinkSupported()) Then
                 baseParams.Style = baseParams.Style Or 14
             End If
 
@@ -133,7 +133,7 @@ Friend NotInheritable Class OptionButton
             Return Me.m_text
         End Get
         Set(ByVal value As String)
-            If (ThemeSupport2.IsCommandLinkSupported()) Then
+            If (CommandLinkSupport.IsCommandLinkSupported()) Then
                 MyBase.Text = value
             Else
                 Me._titleLabel.Text = value
@@ -171,8 +171,8 @@ Friend NotInheritable Class OptionButton
     ''' </summary>
     Public Sub SetDescription(ByVal value As String)
 
-        If (ThemeSupport2.IsCommandLinkSupported()) Then
-            ThemeSupport2.SendMessage(Me.Handle, 5641UI, IntPtr.Zero, value)
+        If (CommandLinkSupport.IsCommandLinkSupported()) Then
+            CommandLinkSupport.SendMessage(Me.Handle, 5641UI, IntPtr.Zero, value)
         Else
             Me._descriptionLabel.Text = value
         End If
@@ -213,11 +213,11 @@ Friend NotInheritable Class OptionButton
         Me.m_state = value
 
         If (changed) Then
-            If (ThemeSupport2.IsCommandLinkSupported()) Then
+            If (CommandLinkSupport.IsCommandLinkSupported()) Then
 
                 ' BCM_SETSHIELD: lParam 1 shows the shield, 0 clears it again when the button
                 ' leaves Elevated.
-                ThemeSupport2.SendMessage(Me.Handle, 5644UI, 0, If(Me.m_state = OptionState.Elevated, 1, 0))
+                CommandLinkSupport.SendMessage(Me.Handle, 5644UI, 0, If(Me.m_state = OptionState.Elevated, 1, 0))
 
             Else
                 Me.FlatStyle = System.Windows.Forms.FlatStyle.Standard
@@ -280,7 +280,7 @@ Friend NotInheritable Class OptionButton
 
         Me.m_active = value
 
-        If (Not ThemeSupport2.IsCommandLinkSupported()) Then
+        If (Not CommandLinkSupport.IsCommandLinkSupported()) Then
             If (changed = False) Then Return
 
             If (Me.m_active = True) Then
@@ -329,7 +329,7 @@ Friend NotInheritable Class OptionButton
     ''' hover.
     ''' </summary>
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
-        If (ThemeSupport2.IsCommandLinkSupported()) Then
+        If (CommandLinkSupport.IsCommandLinkSupported()) Then
             MyBase.OnPaint(e)
             Return
         End If

@@ -24,7 +24,7 @@ Friend NotInheritable Class ThemeSupport
 
 End Class
 
-Friend NotInheritable Class ThemeSupport2
+Friend NotInheritable Class CommandLinkSupport
 
     <DllImport("user32", CharSet:=CharSet.Unicode)> _
     Public Shared Function SendMessage(ByVal hWnd As IntPtr, ByVal msg As UInteger, ByVal wParam As IntPtr, ByVal lParam As String) As IntPtr

@@ -3,7 +3,7 @@ Imports System.Windows.Forms.VisualStyles
 ''' <summary>
 ''' Button base whose whole face is painted by DrawThemedBackground, given the state to draw.
 ''' </summary>
-Friend MustInherit Class Butte
+Friend MustInherit Class ThemedButtonBase
     Inherits ButtonBase
 
     Private m_mouseOver As Boolean
