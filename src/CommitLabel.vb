@@ -87,22 +87,6 @@ Friend Class CommitLabel
         End Set
     End Property
 
-    Public Function pp() As Boolean
-        Return AllowEmpty
-    End Function
-
-    Public Sub pp(ByVal value As Boolean)
-        AllowEmpty = value
-    End Sub
-
-    Public Sub SetVisible(ByVal value As Boolean)
-        AllowEmpty = value
-    End Sub
-
-    Public Sub pj(ByVal handler As EventHandler(Of CancelableEventArgs))
-        AddHandler LinkActivated, handler
-    End Sub
-
     Friend Sub OnLinkActivated(ByVal e As CancelableEventArgs)
         RaiseEvent LinkActivated(Me, e)
     End Sub

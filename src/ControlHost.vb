@@ -136,10 +136,6 @@ Friend Class ControlHost
         UpdateButtons()
     End Sub
 
-    Public Sub kx(ByVal page As CommitLabel, ByVal isBack As Boolean)
-        ShowPage(page, isBack)
-    End Sub
-
     Friend Sub UpdateButtons()
         If current Is Nothing Then Return
         pageLabel.Text = current.Text

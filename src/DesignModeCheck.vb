@@ -8,8 +8,4 @@ Friend NotInheritable Class DesignModeCheck
         Return (c.Site IsNot Nothing AndAlso c.Site.DesignMode) OrElse System.ComponentModel.LicenseManager.UsageMode = System.ComponentModel.LicenseUsageMode.Designtime
     End Function
 
-    Public Shared Function ey(ByVal c As Control) As Boolean
-        Return IsInDesignMode(c)
-    End Function
-
 End Class

@@ -221,7 +221,7 @@ Partial Public Class Form1
         If System.Diagnostics.Debugger.IsAttached Then
             GetFitLayout().BringToFront()
 
-            GetChartPanel().pp(True)
+            GetChartPanel().AllowEmpty = True
         End If
     End Sub
     ''' <summary>

@@ -16,7 +16,7 @@ Partial Public Class Form1
 #Region " Control Events "
     Private Sub AdministratorToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ResetProject()
-        GetDataSource.kx(GetSidePanel, False)
+        GetDataSource.ShowPage(GetSidePanel, False)
     End Sub
 
     ''' <summary>
@@ -190,7 +190,7 @@ Partial Public Class Form1
     Private Function CalibrationReadyToCheck() As Boolean
         ' OrElse skips the question when pp() is False, so no dialog appears unless there are
         ' results to lose.
-        Return Not GetChartPanel.pp() OrElse MessageBox.Show(Localizer.FormatTranslated(StringTable.abr(534144788), Nothing), Localizer.FormatTranslated(StringTable.abr(534144937), Nothing), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes
+        Return Not GetChartPanel.AllowEmpty OrElse MessageBox.Show(Localizer.FormatTranslated(StringTable.abr(534144788), Nothing), Localizer.FormatTranslated(StringTable.abr(534144937), Nothing), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes
     End Function
 
     ''' <summary>
@@ -241,7 +241,7 @@ Partial Public Class Form1
         Kinematics.LinkCount = 0
 
         Grid3.BringToFront()
-        GetChartPanel.pp(False)
+        GetChartPanel.AllowEmpty = False
 
         ' The caption must contain the marker string. Otherwise IndexOf returns -1 and Substring
         ' throws. The text from the marker onward is kept, and only the count in front of it is
@@ -274,7 +274,7 @@ Partial Public Class Form1
             GetHistoryList.Items.Count <> GetResultList.Items.Count OrElse
             GetHistoryList.Items.Count > Kinematics.MaxDimension OrElse GetResultList.Items.Count > Kinematics.MaxDimension Then
 
-            GetResultPanel.pp(False)
+            GetResultPanel.AllowEmpty = False
 
             If GetHistoryList.Items.Count = 0 AndAlso GetResultList.Items.Count = 0 Then
                 coordLabel.Visible = False
@@ -302,7 +302,7 @@ Partial Public Class Form1
             End If
         Else
             coordLabel.Visible = False
-            GetResultPanel.pp(True)
+            GetResultPanel.AllowEmpty = True
 
             ' Keeps raising the cancel flag until _isFitting is cleared, so a new fit never starts
             ' while an earlier one is still using the shared pose arrays. The flag is reset only

@@ -349,7 +349,7 @@ Partial Public Class Form1
                             Dim Test As String = "Kim is 31 day"
                             MessageBox.Show(Localizer.FormatTranslated(Test, {CodeLines(1)}))
                             GetFitLayout().BringToFront()
-                            GetChartPanel().SetVisible(True)
+                            GetChartPanel().AllowEmpty = True
                             Exit Sub
                     End Select
                 End If

@@ -417,7 +417,7 @@ Partial Public Class Form1
         ' The layout is shown only when the counter could be decreased.
         If Lic.DecreaseCounter(1) Then
             GetFitLayout().BringToFront()
-            GetChartPanel().pp(True)
+            GetChartPanel().AllowEmpty = True
         Else
             'License number reached-> Display Alert
             MessageBox.Show(Localizer.FormatTranslated("LICENSENUMBERERROR", Nothing), _

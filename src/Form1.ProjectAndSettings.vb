@@ -136,11 +136,11 @@ Partial Public Class Form1
 
             Call UpdateTitle()
 
-            Me.GetDataSource.kx(Me.GetSidePanel, False)
+            Me.GetDataSource.ShowPage(Me.GetSidePanel, False)
             ResetCalibrationListViews()
             If Me.ProjectAct.Result Then
                 Me.GetFitLayout.BringToFront()
-                Me.GetChartPanel.pp(True)
+                Me.GetChartPanel.AllowEmpty = True
             End If
             Me.LinkSaveProject.Enabled = True
             Me.LinkSaveProjectAs.Enabled = True
@@ -203,7 +203,7 @@ Partial Public Class Form1
                 Me.ProjectAct.RefPos.Add(RefData)
             Next
 
-            Me.ProjectAct.Result = Me.GetChartPanel.pp()
+            Me.ProjectAct.Result = Me.GetChartPanel.AllowEmpty
 
             bf.Serialize(file, Me.ProjectAct)
 
@@ -274,10 +274,10 @@ Partial Public Class Form1
         'Titelleiste einstellen
         Me.GetDataSource.Title = StringTable.abr(534145305) & Me.ProductName & My.Resources.str52 & Me.ProductVersion
 
-        Me.GetSidePanel.pj(New EventHandler(Of CancelableEventArgs)(AddressOf ValidateBeforePrint))
+        AddHandler Me.GetSidePanel.LinkActivated, AddressOf ValidateBeforePrint
 
         If Me._appSettings.Language = String.Empty Then
-            Me.GetDataSource.kx(Me.MarkerView2, False)
+            Me.GetDataSource.ShowPage(Me.MarkerView2, False)
         Else
             Select Case Me._appSettings.Language
                 Case My.Resources.SubLanguage_English
@@ -295,7 +295,7 @@ Partial Public Class Form1
             'Translate method updaten
             Localizer.TranslateControls(Me, True)
 
-            Me.GetDataSource.kx(Me.NewUpgradeNumber, False)
+            Me.GetDataSource.ShowPage(Me.NewUpgradeNumber, False)
         End If
 
 
@@ -462,14 +462,14 @@ Partial Public Class Form1
     Private Sub SelectLanguageSecond(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Localizer.CurrentLanguage = Localizer.DisplayLanguage.Ger
         Localizer.TranslateControls(Me, True)
-        Me.GetDataSource.kx(Me.NewUpgradeNumber, False)
+        Me.GetDataSource.ShowPage(Me.NewUpgradeNumber, False)
     End Sub
 
 
     Private Sub SelectLanguageFirst(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Localizer.CurrentLanguage = Localizer.DisplayLanguage.Eng
         Localizer.TranslateControls(Me, True)
-        Me.GetDataSource.kx(Me.NewUpgradeNumber, False)
+        Me.GetDataSource.ShowPage(Me.NewUpgradeNumber, False)
     End Sub
 #End Region
 
@@ -552,7 +552,7 @@ Partial Public Class Form1
         End Select
         'Eventhandler setzen, da beim Festlegen des Index ein Eventhandler aufgerufen wurde.
         AddHandler Me.Selector2.SelectedIndexChanged, AddressOf ApplyLanguageSelection
-        Me.GetDataSource.kx(Me.MarkerView3, False)
+        Me.GetDataSource.ShowPage(Me.MarkerView3, False)
 
     End Sub
 
@@ -570,7 +570,7 @@ Partial Public Class Form1
 #End Region
 
     Private Sub OnPanelVisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If Me.NewUpgradeNumber.Visible = True AndAlso Me.ReportPath <> String.Empty Then Me.NewUpgradeNumber.pp(True)
+        If Me.NewUpgradeNumber.Visible = True AndAlso Me.ReportPath <> String.Empty Then Me.NewUpgradeNumber.AllowEmpty = True
 
     End Sub
 

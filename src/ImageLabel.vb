@@ -52,7 +52,7 @@ Friend NotInheritable Class ImageLabel
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
         If MyBase.Visible Then
             Dim renderer As VisualStyleRenderer = Nothing
-            If (Application.RenderWithVisualStyles OrElse ThemeSupport.rh()) Then
+            If (Application.RenderWithVisualStyles OrElse ThemeSupport.IsThemed()) Then
                 renderer = New VisualStyleRenderer(VisualStyleElement.Window.Caption.Active)
                 renderer.DrawParentBackground(e.Graphics, MyBase.ClientRectangle, Me)
             End If
@@ -60,12 +60,12 @@ Friend NotInheritable Class ImageLabel
             If (Me.GetImage() IsNot Nothing) Then
                 imageBounds = MyBase.CalcImageRenderBounds(Me.GetImage(), imageBounds, MyBase.RtlTranslateAlignment(MyBase.ImageAlign))
                 If ((MyBase.ImageList IsNot Nothing) AndAlso (MyBase.ImageIndex = 0)) Then
-                    If ((renderer IsNot Nothing) And (DesignModeCheck.ey(Me) = False) And ThemeSupport.rh()) Then
+                    If ((renderer IsNot Nothing) And (DesignModeCheck.IsInDesignMode(Me) = False) And ThemeSupport.IsThemed()) Then
                         VisualStyleRendererExtensions.DrawImageListIcon(renderer, e.Graphics, imageBounds, MyBase.ImageList, MyBase.ImageIndex)
                     Else
                         MyBase.ImageList.Draw(e.Graphics, imageBounds.X, imageBounds.Y, imageBounds.Width, imageBounds.Height, MyBase.ImageIndex)
                     End If
-                ElseIf ((renderer IsNot Nothing) And (DesignModeCheck.ey(Me) = False) And ThemeSupport.rh()) Then
+                ElseIf ((renderer IsNot Nothing) And (DesignModeCheck.IsInDesignMode(Me) = False) And ThemeSupport.IsThemed()) Then
                     VisualStyleRendererExtensions.DrawImage(renderer, e.Graphics, imageBounds, Me.GetImage())
                 Else
                     e.Graphics.DrawImage(Me.GetImage(), imageBounds)
@@ -73,9 +73,9 @@ Friend NotInheritable Class ImageLabel
             End If
             If (MyBase.Text.Length > 0) Then
                 Dim flags As System.Windows.Forms.TextFormatFlags = Me.GetTextFormatFlags(MyBase.TextAlign, MyBase.AutoEllipsis, MyBase.UseMnemonic)
-                If ((DesignModeCheck.ey(Me) = True) OrElse (renderer Is Nothing) OrElse (ThemeSupport.rh() = False)) Then
+                If ((DesignModeCheck.IsInDesignMode(Me) = True) OrElse (renderer Is Nothing) OrElse (ThemeSupport.IsThemed() = False)) Then
                     Dim textBrush As Brush
-                    If ThemeSupport.rh() Then
+                    If ThemeSupport.IsThemed() Then
                         textBrush = SystemBrushes.ActiveCaptionText
                     Else
                         textBrush = SystemBrushes.ControlText

@@ -18,10 +18,6 @@ Friend NotInheritable Class ThemeSupport
         Return enabled
     End Function
 
-    Public Shared Function rh() As Boolean
-        Return IsThemed()
-    End Function
-
 End Class
 
 Friend NotInheritable Class CommandLinkSupport

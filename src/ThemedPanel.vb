@@ -55,12 +55,12 @@ Friend NotInheritable Class ThemedPanel
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-        If ((DesignModeCheck.ey(Me) = False) AndAlso Me.GetBlackBackground() = True AndAlso ThemeSupport.rh() = True) Then
+        If ((DesignModeCheck.IsInDesignMode(Me) = False) AndAlso Me.GetBlackBackground() = True AndAlso ThemeSupport.IsThemed() = True) Then
             Try
                 e.Graphics.Clear(Color.Black)
             Catch
             End Try
-        ElseIf ((DesignModeCheck.ey(Me) = True) OrElse (Me.renderer Is Nothing)) Then
+        ElseIf ((DesignModeCheck.IsInDesignMode(Me) = True) OrElse (Me.renderer Is Nothing)) Then
             Try
                 e.Graphics.Clear(MyBase.BackColor)
             Catch

@@ -44,7 +44,7 @@ Public Class ProjectPageTests
         Dim form As New Form1
         Try
             form.Show()
-            form.DataSource.kx(form.SidePanel, False)
+            form.DataSource.ShowPage(form.SidePanel, False)
             Application.DoEvents()
             Dim clickNext As Action = Sub() form.DataSource.nextButton.PerformClick()
             Assert.Equal(1, MessagesDuring(clickNext))

@@ -49,7 +49,7 @@ Public Class WizardTests
     Public Sub CancelInLinkActivatedKeepsThePage()
         Dim host As ControlHost = Nothing
         Using form As Form = ShowWizard(host)
-            host.Pages(0).pj(Sub(s, e) e.Cancel = True)
+            AddHandler host.Pages(0).LinkActivated, Sub(s, e) e.Cancel = True
             host.nextButton.PerformClick()
             Assert.Equal("page1", Shown(host))
         End Using
@@ -59,10 +59,10 @@ Public Class WizardTests
     Public Sub NextIsEnabledByTheShownPage()
         Dim host As ControlHost = Nothing
         Using form As Form = ShowWizard(host)
-            host.Pages(0).pp(False)
+            host.Pages(0).AllowEmpty = False
             host.nextButton.PerformClick()
             Assert.Equal("page1", Shown(host))
-            host.Pages(0).SetVisible(True)
+            host.Pages(0).AllowEmpty = True
             host.nextButton.PerformClick()
             Assert.Equal("page2", Shown(host))
         End Using
@@ -73,7 +73,7 @@ Public Class WizardTests
         Dim host As ControlHost = Nothing
         Using form As Form = ShowWizard(host)
             host.Pages(2).Highlighted = True
-            host.kx(host.Pages(2), False)
+            host.ShowPage(host.Pages(2), False)
             Assert.Equal(host.FinishButtonText, host.nextButton.Text)
             host.nextButton.PerformClick()
             Application.DoEvents()
