@@ -386,14 +386,14 @@ Partial Public Class Form1
     ''' <summary>
     ''' Editing reuses the entry dialog with all three extra boxes enabled. EnterNewValues disables
     ''' and presets them, so both paths must set them before every ShowDialog. These settings reach
-    ''' the shown dialog only if TASearchV3() returns the same form on each call.
+    ''' the shown dialog only if My.Forms.FormAdd returns the same form on each call.
     ''' </summary>
     Private Sub EditAndSaveValues(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ObjectProviders.GetFormsInstance().TASearchV3().Text = Localizer.FormatTranslated(StringTable.abr(534146174), Nothing)
-        ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox3().Enabled = True
-        ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox2().Enabled = True
-        ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox1().Enabled = True
-        Dim ConditionVC As DialogResult = ObjectProviders.GetFormsInstance().TASearchV3().ShowDialog()
+        ObjectProviders.GetFormsInstance().FormAdd.Text = Localizer.FormatTranslated(StringTable.abr(534146174), Nothing)
+        ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox3().Enabled = True
+        ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox2().Enabled = True
+        ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox1().Enabled = True
+        Dim ConditionVC As DialogResult = ObjectProviders.GetFormsInstance().FormAdd.ShowDialog()
         If ConditionVC = DialogResult.OK Then
             If CalibrationReadyToCheck() = False Then
                 Exit Sub
@@ -401,7 +401,7 @@ Partial Public Class Form1
             ' CDbl parses with the current culture's number format. It throws InvalidCastException
             ' for empty or non-numeric text, and by this point the confirmation has already been
             ' accepted.
-            AddMeasurementRow(ObjectProviders.GetFormsInstance().TASearchV3().GetNameBox().Text, CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetValueBox1().Text), CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetValueBox2().Text), CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetValueBox3().Text), CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox1().Text), CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox2().Text), CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox3().Text))
+            AddMeasurementRow(ObjectProviders.GetFormsInstance().FormAdd.GetNameBox().Text, CDbl(ObjectProviders.GetFormsInstance().FormAdd.GetValueBox1().Text), CDbl(ObjectProviders.GetFormsInstance().FormAdd.GetValueBox2().Text), CDbl(ObjectProviders.GetFormsInstance().FormAdd.GetValueBox3().Text), CDbl(ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox1().Text), CDbl(ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox2().Text), CDbl(ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox3().Text))
             ResetCalibrationListViews()
         End If
     End Sub
@@ -410,21 +410,21 @@ Partial Public Class Form1
     ''' shows them filled but locked.
     ''' </summary>
     Private Sub EnterNewValues(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ObjectProviders.GetFormsInstance().TASearchV3().Text = Localizer.FormatTranslated(StringTable.abr(534146174), Nothing)
-        ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox3().Enabled = False
-        ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox2().Enabled = False
-        ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox1().Enabled = False
-        ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox3().Text = StringTable.abr(534145898)
-        ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox2().Text = StringTable.abr(534145898)
-        ObjectProviders.GetFormsInstance().TASearchV3().GetExtraBox1().Text = StringTable.abr(534145898)
-        Dim ConditionVC As DialogResult = ObjectProviders.GetFormsInstance().TASearchV3().ShowDialog()
+        ObjectProviders.GetFormsInstance().FormAdd.Text = Localizer.FormatTranslated(StringTable.abr(534146174), Nothing)
+        ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox3().Enabled = False
+        ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox2().Enabled = False
+        ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox1().Enabled = False
+        ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox3().Text = StringTable.abr(534145898)
+        ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox2().Text = StringTable.abr(534145898)
+        ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox1().Text = StringTable.abr(534145898)
+        Dim ConditionVC As DialogResult = ObjectProviders.GetFormsInstance().FormAdd.ShowDialog()
         If ConditionVC = DialogResult.OK Then
             If CalibrationReadyToCheck() = False Then
                 Exit Sub
             End If
             ' Only the name and the three main values are passed on; the preset extra boxes are
             ' not read here. The same CDbl parsing rules apply to each value.
-            AddSummaryRow(ObjectProviders.GetFormsInstance().TASearchV3().GetNameBox().Text, CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetValueBox1().Text), CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetValueBox2().Text), CDbl(ObjectProviders.GetFormsInstance().TASearchV3().GetValueBox3().Text))
+            AddSummaryRow(ObjectProviders.GetFormsInstance().FormAdd.GetNameBox().Text, CDbl(ObjectProviders.GetFormsInstance().FormAdd.GetValueBox1().Text), CDbl(ObjectProviders.GetFormsInstance().FormAdd.GetValueBox2().Text), CDbl(ObjectProviders.GetFormsInstance().FormAdd.GetValueBox3().Text))
             ResetCalibrationListViews()
         End If
     End Sub

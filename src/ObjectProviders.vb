@@ -9,13 +9,3 @@ Friend Module ObjectProviders
         Return My.Forms
     End Function
 End Module
-
-Namespace My
-    Partial Friend Module MyProject
-        Partial Friend Class MyForms
-            Friend Function TASearchV3() As FormAdd
-                Return FormAdd
-            End Function
-        End Class
-    End Module
-End Namespace

@@ -11,7 +11,7 @@ Public Class DialogTests
 
     <Fact>
     Public Sub PointDialogReturnsTheEnteredPointUnderForm1sNames()
-        Dim dialog As FormAdd = ObjectProviders.GetFormsInstance().TASearchV3()
+        Dim dialog As FormAdd = ObjectProviders.GetFormsInstance().FormAdd
         Try
             ' As EnterNewValues prepares it: extra boxes locked and preset.
             dialog.GetExtraBox1().Enabled = False
@@ -25,7 +25,7 @@ Public Class DialogTests
                                                                    dialog.GetExtraBox3().Text = "6"
                                                                End Sub)
             Assert.Equal(DialogResult.OK, result)
-            Dim form1_7 As FormAdd = ObjectProviders.GetFormsInstance().TASearchV3()
+            Dim form1_7 As FormAdd = ObjectProviders.GetFormsInstance().FormAdd
             Assert.Equal({"P7", "1", "2", "3", "0", "5", "6"}, {form1_7.GetNameBox().Text, form1_7.GetValueBox1().Text, form1_7.GetValueBox2().Text, form1_7.GetValueBox3().Text, form1_7.GetExtraBox1().Text, form1_7.GetExtraBox2().Text, form1_7.GetExtraBox3().Text})
             Dim form1_8 As FormAdd = ObjectProviders.MesrEditForm
             Assert.Equal({"P7", "1", "2", "3", "0", "5", "6"}, {form1_8.NameTxt.Text, form1_8.TbTxt.Text, form1_8.FbTxt.Text, form1_8.ErrorTxt.Text, form1_8.PilotWidthTxt.Text, form1_8.CCW_LimitTxt.Text, form1_8.CW_LimitTxt.Text})
