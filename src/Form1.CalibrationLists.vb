@@ -209,7 +209,7 @@ Partial Public Class Form1
 
         ' The 100x100 icon sits centred horizontally, with its top 80 above the middle. For a
         ' 400x300 view it spans y 70 to 170, and the two text lines follow at 178 and 196.
-        g.DrawImage(ResourceStrings.GetBitmap5(), CInt(lvListView.Width / 2 - 50), CInt(lvListView.Height / 2 - 80), 100, 100)
+        g.DrawImage(ResourceStrings.GetEmptyListImage(), CInt(lvListView.Width / 2 - 50), CInt(lvListView.Height / 2 - 80), 100, 100)
 
         Dim fontSize As SizeF = g.MeasureString(Localizer.FormatTranslated(StringTable.abr(534144989), Nothing), Me.Font)
         Dim WidthAidPosition As Integer = CInt(fontSize.Width)

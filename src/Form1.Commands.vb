@@ -91,7 +91,7 @@ Partial Public Class Form1
                         CoordLineRobRc = "{" & Kinematics.PoseToString(CurrentPose) & "}"
                         .FileName = GetScaleBox().Text & "_Comau"
                         .Filter = Localizer.FormatTranslated("Export files (*.DTG)|*.DTG")
-                        OutPCV = ResourceStrings.GetString6()
+                        OutPCV = ResourceStrings.GetDtgTemplate()
                     Else
                         Exit Sub
                     End If
@@ -108,7 +108,7 @@ Partial Public Class Form1
                         CoordLineRobRc = Kinematics.QuaternionPoseToString(Kinematics.ToQuaternionPose(CurrentPose))
                         .FileName = GetScaleBox().Text & "_ABB"
                         .Filter = Localizer.FormatTranslated("Export files (*.MOD)|*.MOD")
-                        OutPCV = ResourceStrings.GetString3()
+                        OutPCV = ResourceStrings.GetModTemplate()
                     Else
                         Exit Sub
                     End If
@@ -125,7 +125,7 @@ Partial Public Class Form1
                                                    CurrentPose.PositionX.ToString(_valueFormat).Replace(","c, "."c),
                                                    CurrentPose.PositionY.ToString(_valueFormat).Replace(","c, "."c),
                                                    CurrentPose.PositionZ.ToString(_valueFormat).Replace(","c, "."c))
-                    ExportComauSRC = ResourceStrings.GetString5().Replace("ExportToolNo", ProgramForm.TxtTool.Value.ToString).Replace("ExportTool", CoordLineSetRc)
+                    ExportComauSRC = ResourceStrings.GetSrcTemplate().Replace("ExportToolNo", ProgramForm.TxtTool.Value.ToString).Replace("ExportTool", CoordLineSetRc)
                     Dim EulerTarget As Kinematics.EulerPose = Kinematics.ToEulerPose(Kinematics.TargetPose)
                     Dim FrameFormat As String = "X {0}, Y {1}, Z {2}, A {3}, B {4}, C {5}"
                     CoordLineSetFraming = String.Format(FrameFormat,
@@ -135,12 +135,12 @@ Partial Public Class Form1
                                                         EulerTarget.Alpha.ToString(AngleFormat2).Replace(","c, "."c),
                                                         EulerTarget.Beta.ToString(AngleFormat2).Replace(","c, "."c),
                                                         EulerTarget.Gamma.ToString(AngleFormat2).Replace(","c, "."c))
-                    ExportComauDAT = ResourceStrings.GetString4().Replace("ExportBaseNo", ProgramForm.TxtBase.Value.ToString).Replace("ExportBase", CoordLineSetFraming)
+                    ExportComauDAT = ResourceStrings.GetDatTemplate().Replace("ExportBaseNo", ProgramForm.TxtBase.Value.ToString).Replace("ExportBase", CoordLineSetFraming)
                     CoordLineSetFraming = ProgramForm.TxtBase.Value.ToString
                     CoordLineSetRc = ProgramForm.TxtTool.Value.ToString
                     .FileName = GetScaleBox().Text & "_Program"
                     .Filter = "Export files (*.SRC)|*.SRC"
-                    OutPCV = ResourceStrings.GetString3()
+                    OutPCV = ResourceStrings.GetModTemplate()
                 ElseIf GetOptionRadioC().Checked Then
                     MessageBox.Show(Localizer.FormatTranslated("Coming soon ..."), Me.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub

@@ -450,7 +450,7 @@ Partial Public Class Form1
             Else
                 ' Trim drops any line-break or padding characters left after splitting. Blank
                 ' lines still become empty items.
-                For Each sr As String In ResourceStrings.GetString8().Split(vbNewLine)
+                For Each sr As String In ResourceStrings.GetRobotTypesA().Split(vbNewLine)
                     Selector1.Items.Add(sr.Trim)
                 Next
 
@@ -465,7 +465,7 @@ Partial Public Class Form1
                     Selector1.Items.Add(sr.Trim)
                 Next
             Else
-                For Each sr As String In ResourceStrings.GetString1().Split(vbNewLine)
+                For Each sr As String In ResourceStrings.GetRobotTypesB().Split(vbNewLine)
                     Selector1.Items.Add(sr.Trim)
                 Next
             End If
@@ -479,7 +479,7 @@ Partial Public Class Form1
                     Selector1.Items.Add(sr.Trim)
                 Next
             Else
-                For Each sr As String In ResourceStrings.GetString7().Split(vbNewLine)
+                For Each sr As String In ResourceStrings.GetRobotTypesC().Split(vbNewLine)
                     Selector1.Items.Add(sr.Trim)
                 Next
             End If
@@ -492,7 +492,7 @@ Partial Public Class Form1
                     Selector1.Items.Add(sr.Trim)
                 Next
             Else
-                For Each sr As String In ResourceStrings.GetString2().Split(vbNewLine)
+                For Each sr As String In ResourceStrings.GetRobotTypesD().Split(vbNewLine)
                     Selector1.Items.Add(sr.Trim)
                 Next
             End If

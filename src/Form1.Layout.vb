@@ -244,7 +244,7 @@ Partial Public Class Form1
         Me.Button1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.Button1.AutoSize = True
         Me.Button1.Enabled = False
-        Me.Button1.Image = ResourceStrings.GetBitmap9()
+        Me.Button1.Image = ResourceStrings.GetSaveImage()
         Me.Button1.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.Button1.Location = New System.Drawing.Point(0, 0)
         Me.Button1.Margin = New System.Windows.Forms.Padding(0, 0, 3, 0)
@@ -261,7 +261,7 @@ Partial Public Class Form1
         Me.Button2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.Button2.AutoSize = True
         Me.Button2.Enabled = False
-        Me.Button2.Image = ResourceStrings.GetBitmap9()
+        Me.Button2.Image = ResourceStrings.GetSaveImage()
         Me.Button2.Location = New System.Drawing.Point(76, 0)
         Me.Button2.Margin = New System.Windows.Forms.Padding(3, 0, 0, 0)
         Me.Button2.MinimumSize = New System.Drawing.Size(70, 0)
@@ -816,7 +816,7 @@ Partial Public Class Form1
         '
         'RunButton
         '
-        Me.RunButton.Image = ResourceStrings.GetBitmap6()
+        Me.RunButton.Image = ResourceStrings.GetOpenImage()
         Me.RunButton.Location = New System.Drawing.Point(3, 3)
         Me.RunButton.Name = "RunButton"
         Me.RunButton.Size = New System.Drawing.Size(80, 26)
@@ -827,7 +827,7 @@ Partial Public Class Form1
         '
         'ExportButton
         '
-        Me.ExportButton.Image = ResourceStrings.GetBitmap1()
+        Me.ExportButton.Image = ResourceStrings.GetAddImage()
         Me.ExportButton.Location = New System.Drawing.Point(89, 3)
         Me.ExportButton.Name = "ExportButton"
         Me.ExportButton.Size = New System.Drawing.Size(80, 26)
@@ -838,7 +838,7 @@ Partial Public Class Form1
         '
         'ImportButton
         '
-        Me.ImportButton.Image = ResourceStrings.GetBitmap7()
+        Me.ImportButton.Image = ResourceStrings.GetRemoveImage()
         Me.ImportButton.Location = New System.Drawing.Point(175, 3)
         Me.ImportButton.Name = "ImportButton"
         Me.ImportButton.Size = New System.Drawing.Size(80, 26)
@@ -849,7 +849,7 @@ Partial Public Class Form1
         '
         'ResetButton
         '
-        Me.ResetButton.Image = ResourceStrings.GetBitmap3()
+        Me.ResetButton.Image = ResourceStrings.GetClearImage()
         Me.ResetButton.Location = New System.Drawing.Point(261, 3)
         Me.ResetButton.Name = "ResetButton"
         Me.ResetButton.Size = New System.Drawing.Size(80, 26)
@@ -985,7 +985,7 @@ Partial Public Class Form1
         '
         'BrowseButton
         '
-        Me.BrowseButton.Image = ResourceStrings.GetBitmap6()
+        Me.BrowseButton.Image = ResourceStrings.GetOpenImage()
         Me.BrowseButton.Location = New System.Drawing.Point(3, 3)
         Me.BrowseButton.Name = "BrowseButton"
         Me.BrowseButton.Size = New System.Drawing.Size(80, 26)
@@ -996,7 +996,7 @@ Partial Public Class Form1
         '
         'CopyButton
         '
-        Me.CopyButton.Image = ResourceStrings.GetBitmap1()
+        Me.CopyButton.Image = ResourceStrings.GetAddImage()
         Me.CopyButton.Location = New System.Drawing.Point(89, 3)
         Me.CopyButton.Name = "CopyButton"
         Me.CopyButton.Size = New System.Drawing.Size(80, 26)
@@ -1007,7 +1007,7 @@ Partial Public Class Form1
         '
         'SaveButton
         '
-        Me.SaveButton.Image = ResourceStrings.GetBitmap7()
+        Me.SaveButton.Image = ResourceStrings.GetRemoveImage()
         Me.SaveButton.Location = New System.Drawing.Point(175, 3)
         Me.SaveButton.Name = "SaveButton"
         Me.SaveButton.Size = New System.Drawing.Size(80, 26)
@@ -1018,7 +1018,7 @@ Partial Public Class Form1
         '
         'LoadButton
         '
-        Me.LoadButton.Image = ResourceStrings.GetBitmap3()
+        Me.LoadButton.Image = ResourceStrings.GetClearImage()
         Me.LoadButton.Location = New System.Drawing.Point(261, 3)
         Me.LoadButton.Name = "LoadButton"
         Me.LoadButton.Size = New System.Drawing.Size(80, 26)
@@ -1033,7 +1033,7 @@ Partial Public Class Form1
                     Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.Caption35.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer))
         Me.ResultLayout.SetColumnSpan(Me.Caption35, 2)
-        Me.Caption35.Image = ResourceStrings.GetBitmap2()
+        Me.Caption35.Image = ResourceStrings.GetCoordLabelImage()
         Me.Caption35.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.Caption35.Location = New System.Drawing.Point(3, 369)
         Me.Caption35.Margin = New System.Windows.Forms.Padding(3, 10, 3, 0)
@@ -1528,7 +1528,7 @@ Partial Public Class Form1
         '
         Me.Picture1.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.Picture1.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.Picture1.Image = ResourceStrings.GetBitmap4()
+        Me.Picture1.Image = ResourceStrings.GetCopyImage()
         Me.Picture1.Location = New System.Drawing.Point(255, 7)
         Me.Picture1.Margin = New System.Windows.Forms.Padding(6, 3, 3, 6)
         Me.Picture1.Name = "Picture1"
@@ -1688,7 +1688,7 @@ Partial Public Class Form1
         '
         Me.Picture2.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.Picture2.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.Picture2.Image = ResourceStrings.GetBitmap4()
+        Me.Picture2.Image = ResourceStrings.GetCopyImage()
         Me.Picture2.Location = New System.Drawing.Point(516, 7)
         Me.Picture2.Margin = New System.Windows.Forms.Padding(6, 3, 3, 6)
         Me.Picture2.Name = "Picture2"
@@ -1721,7 +1721,7 @@ Partial Public Class Form1
         '
         Me.Picture4.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.Picture4.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.Picture4.Image = ResourceStrings.GetBitmap4()
+        Me.Picture4.Image = ResourceStrings.GetCopyImage()
         Me.Picture4.Location = New System.Drawing.Point(516, 5)
         Me.Picture4.Margin = New System.Windows.Forms.Padding(6, 3, 3, 6)
         Me.Picture4.Name = "Picture4"
@@ -1881,7 +1881,7 @@ Partial Public Class Form1
         '
         Me.Picture3.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.Picture3.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.Picture3.Image = ResourceStrings.GetBitmap4()
+        Me.Picture3.Image = ResourceStrings.GetCopyImage()
         Me.Picture3.Location = New System.Drawing.Point(516, 7)
         Me.Picture3.Margin = New System.Windows.Forms.Padding(6, 3, 3, 6)
         Me.Picture3.Name = "Picture3"
@@ -1949,7 +1949,7 @@ Partial Public Class Form1
         '
         Me.Picture5.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
         Me.Picture5.Cursor = System.Windows.Forms.Cursors.Hand
-        Me.Picture5.Image = ResourceStrings.GetBitmap4()
+        Me.Picture5.Image = ResourceStrings.GetCopyImage()
         Me.Picture5.Location = New System.Drawing.Point(516, 5)
         Me.Picture5.Margin = New System.Windows.Forms.Padding(6, 3, 3, 6)
         Me.Picture5.Name = "Picture5"

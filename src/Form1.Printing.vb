@@ -59,7 +59,7 @@ Partial Public Class Form1
 
         ' The logo is 367 by 80 and right-aligned to the margin. For example, 100 + 650 - 367 =
         ' 383 is its left edge.
-        e.Graphics.DrawImage(ResourceStrings.GetBitmap8(), PageAreaL + PageAreaW - 367, PageAreaT, 367, 80)
+        e.Graphics.DrawImage(ResourceStrings.GetPrintLogo(), PageAreaL + PageAreaW - 367, PageAreaT, 367, 80)
         ' Text is drawn at the row's y minus the font height, so it sits just above that line.
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534146802), Nothing), HFont, ABrush, PageAreaL + 45, PageAreaT + 90 - HFont.GetHeight) 'Header
         ' This must measure the same text in the same font as the header. The tab's top edge spans
