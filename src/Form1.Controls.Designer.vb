@@ -132,11 +132,11 @@ Partial Public Class Form1
     Friend WithEvents Link3 As LinkLabel
     Friend WithEvents ResultPanel As CommitLabel
     Friend WithEvents ResultLayout As TableLayoutPanel
-    Friend WithEvents ButtonFlow As FlowLayoutPanel
-    Friend WithEvents RunButton As Button
-    Friend WithEvents ExportButton As Button
-    Friend WithEvents ImportButton As Button
-    Friend WithEvents ResetButton As Button
+    Friend WithEvents ReferenceButtonFlow As FlowLayoutPanel
+    Friend WithEvents ReferenceLoadButton As Button
+    Friend WithEvents ReferenceAddButton As Button
+    Friend WithEvents ReferenceRemoveButton As Button
+    Friend WithEvents ReferenceClearButton As Button
     Friend WithEvents ResultList As ListView
     Friend WithEvents ColumnName As ColumnHeader
     Friend WithEvents ColumnValue As ColumnHeader
@@ -152,11 +152,11 @@ Partial Public Class Form1
     Friend WithEvents HistoryColumnG As ColumnHeader
     Friend WithEvents HistoryLabel As Label
     Friend WithEvents HistoryCaption As Label
-    Friend WithEvents ToolFlow As FlowLayoutPanel
-    Friend WithEvents BrowseButton As Button
-    Friend WithEvents CopyButton As Button
-    Friend WithEvents SaveButton As Button
-    Friend WithEvents LoadButton As Button
+    Friend WithEvents RobotButtonFlow As FlowLayoutPanel
+    Friend WithEvents RobotLoadButton As Button
+    Friend WithEvents RobotAddButton As Button
+    Friend WithEvents RobotRemoveButton As Button
+    Friend WithEvents RobotClearButton As Button
     Friend WithEvents Caption35 As Label
     Friend WithEvents ChartPanel As CommitLabel
     Friend WithEvents FooterLayout As TableLayoutPanel

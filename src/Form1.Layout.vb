@@ -50,11 +50,11 @@ Partial Public Class Form1
         Me.Link3 = New System.Windows.Forms.LinkLabel
         Me.ResultPanel = New CommitLabel
         Me.ResultLayout = New System.Windows.Forms.TableLayoutPanel
-        Me.ButtonFlow = New System.Windows.Forms.FlowLayoutPanel
-        Me.RunButton = New System.Windows.Forms.Button
-        Me.ExportButton = New System.Windows.Forms.Button
-        Me.ImportButton = New System.Windows.Forms.Button
-        Me.ResetButton = New System.Windows.Forms.Button
+        Me.ReferenceButtonFlow = New System.Windows.Forms.FlowLayoutPanel
+        Me.ReferenceLoadButton = New System.Windows.Forms.Button
+        Me.ReferenceAddButton = New System.Windows.Forms.Button
+        Me.ReferenceRemoveButton = New System.Windows.Forms.Button
+        Me.ReferenceClearButton = New System.Windows.Forms.Button
         Me.ResultList = New System.Windows.Forms.ListView
         Me.ColumnName = New System.Windows.Forms.ColumnHeader
         Me.ColumnValue = New System.Windows.Forms.ColumnHeader
@@ -70,11 +70,11 @@ Partial Public Class Form1
         Me.HistoryColumnG = New System.Windows.Forms.ColumnHeader
         Me.HistoryLabel = New System.Windows.Forms.Label
         Me.HistoryCaption = New System.Windows.Forms.Label
-        Me.ToolFlow = New System.Windows.Forms.FlowLayoutPanel
-        Me.BrowseButton = New System.Windows.Forms.Button
-        Me.CopyButton = New System.Windows.Forms.Button
-        Me.SaveButton = New System.Windows.Forms.Button
-        Me.LoadButton = New System.Windows.Forms.Button
+        Me.RobotButtonFlow = New System.Windows.Forms.FlowLayoutPanel
+        Me.RobotLoadButton = New System.Windows.Forms.Button
+        Me.RobotAddButton = New System.Windows.Forms.Button
+        Me.RobotRemoveButton = New System.Windows.Forms.Button
+        Me.RobotClearButton = New System.Windows.Forms.Button
         Me.Caption35 = New System.Windows.Forms.Label
         Me.ChartPanel = New CommitLabel
         Me.FooterLayout = New System.Windows.Forms.TableLayoutPanel
@@ -204,8 +204,8 @@ Partial Public Class Form1
         Me.Flow7.SuspendLayout()
         Me.ResultPanel.SuspendLayout()
         Me.ResultLayout.SuspendLayout()
-        Me.ButtonFlow.SuspendLayout()
-        Me.ToolFlow.SuspendLayout()
+        Me.ReferenceButtonFlow.SuspendLayout()
+        Me.RobotButtonFlow.SuspendLayout()
         Me.ChartPanel.SuspendLayout()
         Me.FooterLayout.SuspendLayout()
         Me.Grid1.SuspendLayout()
@@ -782,12 +782,12 @@ Partial Public Class Form1
         Me.ResultLayout.ColumnCount = 2
         Me.ResultLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
         Me.ResultLayout.ColumnStyles.Add(New System.Windows.Forms.ColumnStyle(System.Windows.Forms.SizeType.Percent, 50.0!))
-        Me.ResultLayout.Controls.Add(Me.ButtonFlow, 1, 2)
+        Me.ResultLayout.Controls.Add(Me.ReferenceButtonFlow, 1, 2)
         Me.ResultLayout.Controls.Add(Me.ResultList, 1, 1)
         Me.ResultLayout.Controls.Add(Me.HistoryList, 0, 1)
         Me.ResultLayout.Controls.Add(Me.HistoryLabel, 1, 0)
         Me.ResultLayout.Controls.Add(Me.HistoryCaption, 0, 0)
-        Me.ResultLayout.Controls.Add(Me.ToolFlow, 0, 2)
+        Me.ResultLayout.Controls.Add(Me.RobotButtonFlow, 0, 2)
         Me.ResultLayout.Controls.Add(Me.Caption35, 0, 3)
         Me.ResultLayout.Dock = System.Windows.Forms.DockStyle.Fill
         Me.ResultLayout.Location = New System.Drawing.Point(0, 0)
@@ -801,62 +801,62 @@ Partial Public Class Form1
         Me.ResultLayout.Size = New System.Drawing.Size(709, 409)
         Me.ResultLayout.TabIndex = 1
         '
-        'ButtonFlow
+        'ReferenceButtonFlow
         '
-        Me.ButtonFlow.AutoSize = True
-        Me.ButtonFlow.Controls.Add(Me.RunButton)
-        Me.ButtonFlow.Controls.Add(Me.ExportButton)
-        Me.ButtonFlow.Controls.Add(Me.ImportButton)
-        Me.ButtonFlow.Controls.Add(Me.ResetButton)
-        Me.ButtonFlow.Location = New System.Drawing.Point(354, 327)
-        Me.ButtonFlow.Margin = New System.Windows.Forms.Padding(0)
-        Me.ButtonFlow.Name = "ButtonFlow"
-        Me.ButtonFlow.Size = New System.Drawing.Size(344, 32)
-        Me.ButtonFlow.TabIndex = 5
+        Me.ReferenceButtonFlow.AutoSize = True
+        Me.ReferenceButtonFlow.Controls.Add(Me.ReferenceLoadButton)
+        Me.ReferenceButtonFlow.Controls.Add(Me.ReferenceAddButton)
+        Me.ReferenceButtonFlow.Controls.Add(Me.ReferenceRemoveButton)
+        Me.ReferenceButtonFlow.Controls.Add(Me.ReferenceClearButton)
+        Me.ReferenceButtonFlow.Location = New System.Drawing.Point(354, 327)
+        Me.ReferenceButtonFlow.Margin = New System.Windows.Forms.Padding(0)
+        Me.ReferenceButtonFlow.Name = "ButtonFlow"
+        Me.ReferenceButtonFlow.Size = New System.Drawing.Size(344, 32)
+        Me.ReferenceButtonFlow.TabIndex = 5
         '
-        'RunButton
+        'ReferenceLoadButton
         '
-        Me.RunButton.Image = ResourceStrings.GetOpenImage()
-        Me.RunButton.Location = New System.Drawing.Point(3, 3)
-        Me.RunButton.Name = "RunButton"
-        Me.RunButton.Size = New System.Drawing.Size(80, 26)
-        Me.RunButton.TabIndex = 0
-        Me.RunButton.Text = "装载到仓"
-        Me.RunButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
-        Me.RunButton.UseVisualStyleBackColor = True
+        Me.ReferenceLoadButton.Image = ResourceStrings.GetOpenImage()
+        Me.ReferenceLoadButton.Location = New System.Drawing.Point(3, 3)
+        Me.ReferenceLoadButton.Name = "RunButton"
+        Me.ReferenceLoadButton.Size = New System.Drawing.Size(80, 26)
+        Me.ReferenceLoadButton.TabIndex = 0
+        Me.ReferenceLoadButton.Text = "装载到仓"
+        Me.ReferenceLoadButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.ReferenceLoadButton.UseVisualStyleBackColor = True
         '
-        'ExportButton
+        'ReferenceAddButton
         '
-        Me.ExportButton.Image = ResourceStrings.GetAddImage()
-        Me.ExportButton.Location = New System.Drawing.Point(89, 3)
-        Me.ExportButton.Name = "ExportButton"
-        Me.ExportButton.Size = New System.Drawing.Size(80, 26)
-        Me.ExportButton.TabIndex = 1
-        Me.ExportButton.Text = "第二步"
-        Me.ExportButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
-        Me.ExportButton.UseVisualStyleBackColor = True
+        Me.ReferenceAddButton.Image = ResourceStrings.GetAddImage()
+        Me.ReferenceAddButton.Location = New System.Drawing.Point(89, 3)
+        Me.ReferenceAddButton.Name = "ExportButton"
+        Me.ReferenceAddButton.Size = New System.Drawing.Size(80, 26)
+        Me.ReferenceAddButton.TabIndex = 1
+        Me.ReferenceAddButton.Text = "第二步"
+        Me.ReferenceAddButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.ReferenceAddButton.UseVisualStyleBackColor = True
         '
-        'ImportButton
+        'ReferenceRemoveButton
         '
-        Me.ImportButton.Image = ResourceStrings.GetRemoveImage()
-        Me.ImportButton.Location = New System.Drawing.Point(175, 3)
-        Me.ImportButton.Name = "ImportButton"
-        Me.ImportButton.Size = New System.Drawing.Size(80, 26)
-        Me.ImportButton.TabIndex = 2
-        Me.ImportButton.Text = "生成入库单PDF"
-        Me.ImportButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
-        Me.ImportButton.UseVisualStyleBackColor = True
+        Me.ReferenceRemoveButton.Image = ResourceStrings.GetRemoveImage()
+        Me.ReferenceRemoveButton.Location = New System.Drawing.Point(175, 3)
+        Me.ReferenceRemoveButton.Name = "ImportButton"
+        Me.ReferenceRemoveButton.Size = New System.Drawing.Size(80, 26)
+        Me.ReferenceRemoveButton.TabIndex = 2
+        Me.ReferenceRemoveButton.Text = "生成入库单PDF"
+        Me.ReferenceRemoveButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.ReferenceRemoveButton.UseVisualStyleBackColor = True
         '
-        'ResetButton
+        'ReferenceClearButton
         '
-        Me.ResetButton.Image = ResourceStrings.GetClearImage()
-        Me.ResetButton.Location = New System.Drawing.Point(261, 3)
-        Me.ResetButton.Name = "ResetButton"
-        Me.ResetButton.Size = New System.Drawing.Size(80, 26)
-        Me.ResetButton.TabIndex = 3
-        Me.ResetButton.Text = "保存表单"
-        Me.ResetButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
-        Me.ResetButton.UseVisualStyleBackColor = True
+        Me.ReferenceClearButton.Image = ResourceStrings.GetClearImage()
+        Me.ReferenceClearButton.Location = New System.Drawing.Point(261, 3)
+        Me.ReferenceClearButton.Name = "ResetButton"
+        Me.ReferenceClearButton.Size = New System.Drawing.Size(80, 26)
+        Me.ReferenceClearButton.TabIndex = 3
+        Me.ReferenceClearButton.Text = "保存表单"
+        Me.ReferenceClearButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.ReferenceClearButton.UseVisualStyleBackColor = True
         '
         'ResultList
         '
@@ -970,62 +970,62 @@ Partial Public Class Form1
         Me.HistoryCaption.TabIndex = 0
         Me.HistoryCaption.Text = "已选物料列表：" & StringTable.abr(534144533)
         '
-        'ToolFlow
+        'RobotButtonFlow
         '
-        Me.ToolFlow.AutoSize = True
-        Me.ToolFlow.Controls.Add(Me.BrowseButton)
-        Me.ToolFlow.Controls.Add(Me.CopyButton)
-        Me.ToolFlow.Controls.Add(Me.SaveButton)
-        Me.ToolFlow.Controls.Add(Me.LoadButton)
-        Me.ToolFlow.Location = New System.Drawing.Point(0, 327)
-        Me.ToolFlow.Margin = New System.Windows.Forms.Padding(0)
-        Me.ToolFlow.Name = "ToolFlow"
-        Me.ToolFlow.Size = New System.Drawing.Size(344, 32)
-        Me.ToolFlow.TabIndex = 4
+        Me.RobotButtonFlow.AutoSize = True
+        Me.RobotButtonFlow.Controls.Add(Me.RobotLoadButton)
+        Me.RobotButtonFlow.Controls.Add(Me.RobotAddButton)
+        Me.RobotButtonFlow.Controls.Add(Me.RobotRemoveButton)
+        Me.RobotButtonFlow.Controls.Add(Me.RobotClearButton)
+        Me.RobotButtonFlow.Location = New System.Drawing.Point(0, 327)
+        Me.RobotButtonFlow.Margin = New System.Windows.Forms.Padding(0)
+        Me.RobotButtonFlow.Name = "ToolFlow"
+        Me.RobotButtonFlow.Size = New System.Drawing.Size(344, 32)
+        Me.RobotButtonFlow.TabIndex = 4
         '
-        'BrowseButton
+        'RobotLoadButton
         '
-        Me.BrowseButton.Image = ResourceStrings.GetOpenImage()
-        Me.BrowseButton.Location = New System.Drawing.Point(3, 3)
-        Me.BrowseButton.Name = "BrowseButton"
-        Me.BrowseButton.Size = New System.Drawing.Size(80, 26)
-        Me.BrowseButton.TabIndex = 0
-        Me.BrowseButton.Text = "装载到仓"
-        Me.BrowseButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
-        Me.BrowseButton.UseVisualStyleBackColor = True
+        Me.RobotLoadButton.Image = ResourceStrings.GetOpenImage()
+        Me.RobotLoadButton.Location = New System.Drawing.Point(3, 3)
+        Me.RobotLoadButton.Name = "BrowseButton"
+        Me.RobotLoadButton.Size = New System.Drawing.Size(80, 26)
+        Me.RobotLoadButton.TabIndex = 0
+        Me.RobotLoadButton.Text = "装载到仓"
+        Me.RobotLoadButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.RobotLoadButton.UseVisualStyleBackColor = True
         '
-        'CopyButton
+        'RobotAddButton
         '
-        Me.CopyButton.Image = ResourceStrings.GetAddImage()
-        Me.CopyButton.Location = New System.Drawing.Point(89, 3)
-        Me.CopyButton.Name = "CopyButton"
-        Me.CopyButton.Size = New System.Drawing.Size(80, 26)
-        Me.CopyButton.TabIndex = 1
-        Me.CopyButton.Text = "第二步"
-        Me.CopyButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
-        Me.CopyButton.UseVisualStyleBackColor = True
+        Me.RobotAddButton.Image = ResourceStrings.GetAddImage()
+        Me.RobotAddButton.Location = New System.Drawing.Point(89, 3)
+        Me.RobotAddButton.Name = "CopyButton"
+        Me.RobotAddButton.Size = New System.Drawing.Size(80, 26)
+        Me.RobotAddButton.TabIndex = 1
+        Me.RobotAddButton.Text = "第二步"
+        Me.RobotAddButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.RobotAddButton.UseVisualStyleBackColor = True
         '
-        'SaveButton
+        'RobotRemoveButton
         '
-        Me.SaveButton.Image = ResourceStrings.GetRemoveImage()
-        Me.SaveButton.Location = New System.Drawing.Point(175, 3)
-        Me.SaveButton.Name = "SaveButton"
-        Me.SaveButton.Size = New System.Drawing.Size(80, 26)
-        Me.SaveButton.TabIndex = 2
-        Me.SaveButton.Text = "生成入库单PDF"
-        Me.SaveButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
-        Me.SaveButton.UseVisualStyleBackColor = True
+        Me.RobotRemoveButton.Image = ResourceStrings.GetRemoveImage()
+        Me.RobotRemoveButton.Location = New System.Drawing.Point(175, 3)
+        Me.RobotRemoveButton.Name = "SaveButton"
+        Me.RobotRemoveButton.Size = New System.Drawing.Size(80, 26)
+        Me.RobotRemoveButton.TabIndex = 2
+        Me.RobotRemoveButton.Text = "生成入库单PDF"
+        Me.RobotRemoveButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.RobotRemoveButton.UseVisualStyleBackColor = True
         '
-        'LoadButton
+        'RobotClearButton
         '
-        Me.LoadButton.Image = ResourceStrings.GetClearImage()
-        Me.LoadButton.Location = New System.Drawing.Point(261, 3)
-        Me.LoadButton.Name = "LoadButton"
-        Me.LoadButton.Size = New System.Drawing.Size(80, 26)
-        Me.LoadButton.TabIndex = 3
-        Me.LoadButton.Text = "保存表单"
-        Me.LoadButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
-        Me.LoadButton.UseVisualStyleBackColor = True
+        Me.RobotClearButton.Image = ResourceStrings.GetClearImage()
+        Me.RobotClearButton.Location = New System.Drawing.Point(261, 3)
+        Me.RobotClearButton.Name = "LoadButton"
+        Me.RobotClearButton.Size = New System.Drawing.Size(80, 26)
+        Me.RobotClearButton.TabIndex = 3
+        Me.RobotClearButton.Text = "保存表单"
+        Me.RobotClearButton.TextImageRelation = System.Windows.Forms.TextImageRelation.ImageBeforeText
+        Me.RobotClearButton.UseVisualStyleBackColor = True
         '
         'Caption35
         '
@@ -2496,8 +2496,8 @@ Partial Public Class Form1
         Me.ResultPanel.ResumeLayout(False)
         Me.ResultLayout.ResumeLayout(False)
         Me.ResultLayout.PerformLayout()
-        Me.ButtonFlow.ResumeLayout(False)
-        Me.ToolFlow.ResumeLayout(False)
+        Me.ReferenceButtonFlow.ResumeLayout(False)
+        Me.RobotButtonFlow.ResumeLayout(False)
         Me.ChartPanel.ResumeLayout(False)
         Me.FooterLayout.ResumeLayout(False)
         Me.Grid1.ResumeLayout(False)

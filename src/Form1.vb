@@ -122,14 +122,14 @@ Partial Public Class Form1
         AddHandler Link1.LinkClicked, AddressOf OnLoadLinkClicked
         AddHandler Link2.LinkClicked, AddressOf OnOpenRobotLinkClicked
         AddHandler Link3.LinkClicked, AddressOf OnEditLinkClicked
-        AddHandler BrowseButton.Click, AddressOf BrowseAndLoad
-        AddHandler CopyButton.Click, AddressOf EditAndSaveValues
-        AddHandler SaveButton.Click, AddressOf OnRemoveRobPosClicked
-        AddHandler LoadButton.Click, AddressOf OnClearRobPosClicked
-        AddHandler RunButton.Click, AddressOf OpenDataFile
-        AddHandler ExportButton.Click, AddressOf EnterNewValues
-        AddHandler ImportButton.Click, AddressOf OnRemoveRefPosClicked
-        AddHandler ResetButton.Click, AddressOf OnClearRefPosClicked
+        AddHandler RobotLoadButton.Click, AddressOf BrowseAndLoad
+        AddHandler RobotAddButton.Click, AddressOf EditAndSaveValues
+        AddHandler RobotRemoveButton.Click, AddressOf OnRemoveRobPosClicked
+        AddHandler RobotClearButton.Click, AddressOf OnClearRobPosClicked
+        AddHandler ReferenceLoadButton.Click, AddressOf OpenDataFile
+        AddHandler ReferenceAddButton.Click, AddressOf EnterNewValues
+        AddHandler ReferenceRemoveButton.Click, AddressOf OnRemoveRefPosClicked
+        AddHandler ReferenceClearButton.Click, AddressOf OnClearRefPosClicked
         For Each lv As ListView In New ListView() {HistoryList, ResultList}
             AddHandler lv.DragDrop, AddressOf CalibrationLV_DragDrop
             AddHandler lv.DragLeave, AddressOf CalibrationLV_DragLeave
