@@ -83,8 +83,8 @@ Partial Public Class Form1
     ''' <summary>
     ''' The path is joined with plain string concatenation. Any separator between the local
     ''' application data folder and the product name must therefore come from the string-table
-    ''' piece. The file names used here, at 234 and at 236 all share the same folder prefix and
-    ''' differ only in the last piece.
+    ''' piece. The file names used here, in _licenseFilePath and in SourceFilePath all share the
+    ''' same folder prefix and differ only in the last piece.
     ''' </summary>
     Private DefaultsFilePath As String = System.Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) + StringTable.GetString(534138862) + Me.ProductName + StringTable.GetString(534138390)
     Private ExportDirectory As String = String.Empty
