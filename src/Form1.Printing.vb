@@ -393,8 +393,7 @@ Partial Public Class Form1
         ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox3().Enabled = True
         ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox2().Enabled = True
         ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox1().Enabled = True
-        Dim ConditionVC As DialogResult = ObjectProviders.GetFormsInstance().FormAdd.ShowDialog()
-        If ConditionVC = DialogResult.OK Then
+        If ObjectProviders.GetFormsInstance().FormAdd.ShowDialog() = DialogResult.OK Then
             If CalibrationReadyToCheck() = False Then
                 Exit Sub
             End If
@@ -417,8 +416,7 @@ Partial Public Class Form1
         ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox3().Text = StringTable.abr(534145898)
         ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox2().Text = StringTable.abr(534145898)
         ObjectProviders.GetFormsInstance().FormAdd.GetExtraBox1().Text = StringTable.abr(534145898)
-        Dim ConditionVC As DialogResult = ObjectProviders.GetFormsInstance().FormAdd.ShowDialog()
-        If ConditionVC = DialogResult.OK Then
+        If ObjectProviders.GetFormsInstance().FormAdd.ShowDialog() = DialogResult.OK Then
             If CalibrationReadyToCheck() = False Then
                 Exit Sub
             End If
