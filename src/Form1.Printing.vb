@@ -85,132 +85,105 @@ Partial Public Class Form1
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534146797), Nothing), NFont, EBrush, x, y - NFont.GetHeight)
         y = y + 40
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534139407), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XA As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534139407), Nothing) + StringTable.abr(534146311), BFont)
         ' Fields on a row follow one another by measured width: 2 units after a label and 6 after
         ' a value. A label at x = 100 measuring 58.4 wide puts the value at CInt(160.4) = 160.
         ' Nothing wraps, so a long value pushes every later field on the row to the right.
-        x = CInt(XA + (XSize.Width + 2))
+        x = CInt(x + (XSize.Width + 2))
         e.Graphics.DrawString(GetInputBox().Text, SFont, NBrush, x, y - SFont.GetHeight)
-        Dim XB As Single = x
         XSize = e.Graphics.MeasureString(GetInputBox().Text, SFont)
-        x = CInt(XB + (XSize.Width + 6))
+        x = CInt(x + (XSize.Width + 6))
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534139902), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XC As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534139902), Nothing) + StringTable.abr(534146311), BFont)
-        x = CInt(XC + (XSize.Width + 2))
+        x = CInt(x + (XSize.Width + 2))
         e.Graphics.DrawString(DatePicker1().Text, SFont, NBrush, x, y - SFont.GetHeight)
-        Dim XD As Single = x
         XSize = e.Graphics.MeasureString(DatePicker1().Text, SFont)
-        x = CInt(XD + (XSize.Width + 6))
+        x = CInt(x + (XSize.Width + 6))
         ' Each new row restarts at the left margin, 40 units lower.
         x = PageAreaL
         y = y + 40
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534139550), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XE As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534139550), Nothing) + StringTable.abr(534146311), BFont)
-        x = CInt(XE + (XSize.Width + 2))
+        x = CInt(x + (XSize.Width + 2))
         e.Graphics.DrawString(GetOutputBox().Text, SFont, NBrush, x, y - SFont.GetHeight)
-        Dim XF As Single = x
         XSize = e.Graphics.MeasureString(GetOutputBox().Text, SFont)
-        x = CInt(XF + (XSize.Width + 6))
+        x = CInt(x + (XSize.Width + 6))
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534139493), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XG As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534139493), Nothing) + StringTable.abr(534146311), BFont)
-        x = CInt(XG + (XSize.Width + 2))
+        x = CInt(x + (XSize.Width + 2))
         e.Graphics.DrawString(GetParameterBox().Text, SFont, NBrush, x, y - SFont.GetHeight)
-        Dim XH As Single = x
         XSize = e.Graphics.MeasureString(GetParameterBox().Text, SFont)
-        x = CInt(XH + (XSize.Width + 6))
+        x = CInt(x + (XSize.Width + 6))
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534139464), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XI As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534139464), Nothing) + StringTable.abr(534146311), BFont)
-        x = CInt(XI + (XSize.Width + 2))
+        x = CInt(x + (XSize.Width + 2))
         e.Graphics.DrawString(GetNoteBox().Text, SFont, NBrush, x, y - SFont.GetHeight)
-        Dim XJ As Single = x
         XSize = e.Graphics.MeasureString(GetNoteBox().Text, SFont)
-        x = CInt(XJ + (XSize.Width + 6))
+        x = CInt(x + (XSize.Width + 6))
         x = PageAreaL
         y = y + 40
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534141886), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XK As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534141886), Nothing) + StringTable.abr(534146311), BFont)
-        x = CInt(XK + (XSize.Width + 2))
+        x = CInt(x + (XSize.Width + 2))
         ' At most one unit name is printed, checked in the order A, B, D, C. If none is checked,
         ' the row goes straight on to the next label.
         If GetOptionRadioA().Checked = True Then
             e.Graphics.DrawString(StringTable.abr(534139189), SFont, NBrush, x, y - SFont.GetHeight)
-            Dim XAA As Single = x
             XSize = e.Graphics.MeasureString(StringTable.abr(534139189), SFont)
-            x = CInt(XAA + (XSize.Width + 6))
+            x = CInt(x + (XSize.Width + 6))
         ElseIf GetOptionRadioB().Checked = True Then
             e.Graphics.DrawString(StringTable.abr(534139181), SFont, NBrush, x, y - SFont.GetHeight)
-            Dim XAB As Single = x
             XSize = e.Graphics.MeasureString(StringTable.abr(534139181), SFont)
-            x = CInt(XAB + (XSize.Width + 6))
+            x = CInt(x + (XSize.Width + 6))
         ElseIf GetOptionRadioD().Checked = True Then
             e.Graphics.DrawString(StringTable.abr(534139204), SFont, NBrush, x, y - SFont.GetHeight)
-            Dim XAC As Single = x
             XSize = e.Graphics.MeasureString(StringTable.abr(534139204), SFont)
-            x = CInt(XAC + (XSize.Width + 6))
+            x = CInt(x + (XSize.Width + 6))
         ElseIf GetOptionRadioC().Checked = True Then
             e.Graphics.DrawString(StringTable.abr(534139233), SFont, NBrush, x, y - SFont.GetHeight)
-            Dim XAD As Single = x
             XSize = e.Graphics.MeasureString(StringTable.abr(534139233), SFont)
-            x = CInt(XAD + (XSize.Width + 6))
+            x = CInt(x + (XSize.Width + 6))
         End If
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534146319), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XL As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534146319), Nothing) + StringTable.abr(534146311), BFont)
-        x = CInt(XL + (XSize.Width + 2))
+        x = CInt(x + (XSize.Width + 2))
         e.Graphics.DrawString(Selector1().Text, SFont, NBrush, x, y - SFont.GetHeight)
-        Dim XM As Single = x
         XSize = e.Graphics.MeasureString(Selector1().Text, SFont)
-        x = CInt(XM + (XSize.Width + 6))
+        x = CInt(x + (XSize.Width + 6))
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534140813), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XN As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534140813), Nothing) + StringTable.abr(534146311), BFont)
-        x = CInt(XN + (XSize.Width + 2))
+        x = CInt(x + (XSize.Width + 2))
         e.Graphics.DrawString(GetScaleBox().Text, SFont, NBrush, x, y - SFont.GetHeight)
-        Dim XO As Single = x
         XSize = e.Graphics.MeasureString(GetScaleBox().Text, SFont)
-        x = CInt(XO + (XSize.Width + 6))
+        x = CInt(x + (XSize.Width + 6))
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534146360), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XP As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534146360), Nothing) + StringTable.abr(534146311), BFont)
-        x = CInt(XP + (XSize.Width + 2))
+        x = CInt(x + (XSize.Width + 2))
         e.Graphics.DrawString(GetOffsetBox().Text, SFont, NBrush, x, y - SFont.GetHeight)
-        Dim XQ As Single = x
         XSize = e.Graphics.MeasureString(GetOffsetBox().Text, SFont)
-        x = CInt(XQ + (XSize.Width + 6))
+        x = CInt(x + (XSize.Width + 6))
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534141018), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XR As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534141018), Nothing) + StringTable.abr(534146311), BFont)
-        x = CInt(XR + (XSize.Width + 2))
+        x = CInt(x + (XSize.Width + 2))
         e.Graphics.DrawString(GetLimitBox().Text, SFont, NBrush, x, y - SFont.GetHeight)
-        Dim XS As Single = x
         XSize = e.Graphics.MeasureString(GetLimitBox().Text, SFont)
-        x = CInt(XS + (XSize.Width + 6))
+        x = CInt(x + (XSize.Width + 6))
         x = PageAreaL
         y = y + 40
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534139868), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XT As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534139868), Nothing) + StringTable.abr(534146311), BFont)
-        x = CInt(XT + (XSize.Width + 2))
+        x = CInt(x + (XSize.Width + 2))
         e.Graphics.DrawString(GetToleranceBox().Text, SFont, NBrush, x, y - SFont.GetHeight)
-        Dim XU As Single = x
         XSize = e.Graphics.MeasureString(GetToleranceBox().Text, SFont)
-        x = CInt(XU + (XSize.Width + 6))
+        x = CInt(x + (XSize.Width + 6))
         x = PageAreaL
         y = y + 40
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534139784), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XV As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534139784), Nothing) + StringTable.abr(534146311), BFont)
-        x = CInt(XV + (XSize.Width + 2))
+        x = CInt(x + (XSize.Width + 2))
         e.Graphics.DrawString(GetThresholdBox().Text, SFont, NBrush, x, y - SFont.GetHeight)
-        Dim XW As Single = x
         XSize = e.Graphics.MeasureString(GetThresholdBox().Text, SFont)
-        x = CInt(XW + (XSize.Width + 6))
+        x = CInt(x + (XSize.Width + 6))
         x = PageAreaL
         ' The extra 20 units set the statistics heading apart from the settings block.
         y = y + 60
