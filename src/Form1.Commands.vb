@@ -65,7 +65,7 @@ Partial Public Class Form1
 
         Dim SFD As New SaveFileDialog()
         ' create a new instance of the save dlg box
-        Dim OutPCV As String = String.Empty
+        Dim ExportText As String = String.Empty
         Dim CoordLineRobFraming As String = String.Empty
         Dim CoordLineRobRc As String = String.Empty
         Dim CoordLineSetFraming As String = String.Empty
@@ -91,7 +91,7 @@ Partial Public Class Form1
                         CoordLineRobRc = "{" & Kinematics.PoseToString(CurrentPose) & "}"
                         .FileName = GetScaleBox().Text & "_Comau"
                         .Filter = Localizer.FormatTranslated("Export files (*.DTG)|*.DTG")
-                        OutPCV = ResourceStrings.GetDtgTemplate()
+                        ExportText = ResourceStrings.GetDtgTemplate()
                     Else
                         Exit Sub
                     End If
@@ -108,7 +108,7 @@ Partial Public Class Form1
                         CoordLineRobRc = Kinematics.QuaternionPoseToString(Kinematics.ToQuaternionPose(CurrentPose))
                         .FileName = GetScaleBox().Text & "_ABB"
                         .Filter = Localizer.FormatTranslated("Export files (*.MOD)|*.MOD")
-                        OutPCV = ResourceStrings.GetModTemplate()
+                        ExportText = ResourceStrings.GetModTemplate()
                     Else
                         Exit Sub
                     End If
@@ -140,7 +140,7 @@ Partial Public Class Form1
                     CoordLineSetRc = ProgramForm.TxtTool.Value.ToString
                     .FileName = GetScaleBox().Text & "_Program"
                     .Filter = "Export files (*.SRC)|*.SRC"
-                    OutPCV = ResourceStrings.GetModTemplate()
+                    ExportText = ResourceStrings.GetModTemplate()
                 ElseIf GetOptionRadioC().Checked Then
                     MessageBox.Show(Localizer.FormatTranslated("Coming soon ..."), Me.ProductName, MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Sub
@@ -159,12 +159,12 @@ Partial Public Class Form1
                     IO.File.WriteAllText(pathCombine & ".DAT",
                                          ExportComauDAT.Replace("mainSRC", FileBase & ".DAT"))
                 Else
-                    OutPCV = OutPCV.Replace("ExportName", IO.Path.GetFileNameWithoutExtension(.FileName))
-                    OutPCV = OutPCV.Replace("ExportKonstantenSet", CoordLineSetFraming)
-                    OutPCV = OutPCV.Replace("ExportConstRC", CoordLineSetRc)
-                    OutPCV = OutPCV.Replace("ExportDestanteTRF", CoordLineRobFraming)
-                    OutPCV = OutPCV.Replace("ExportTRF", CoordLineRobRc)
-                    IO.File.WriteAllText(.FileName, OutPCV)
+                    ExportText = ExportText.Replace("ExportName", IO.Path.GetFileNameWithoutExtension(.FileName))
+                    ExportText = ExportText.Replace("ExportKonstantenSet", CoordLineSetFraming)
+                    ExportText = ExportText.Replace("ExportConstRC", CoordLineSetRc)
+                    ExportText = ExportText.Replace("ExportDestanteTRF", CoordLineRobFraming)
+                    ExportText = ExportText.Replace("ExportTRF", CoordLineRobRc)
+                    IO.File.WriteAllText(.FileName, ExportText)
                 End If
             End With
         Catch ex As Exception
