@@ -9,11 +9,11 @@ Partial Public Class Form1
         Dim xDoc As New Xml.XmlDocument
         Dim customTypes(0 To 0) As Type
         customTypes(0) = GetType(ProjectInfo)
-        Dim bf As New System.Xml.Serialization.XmlSerializer(GetType(List(Of ProjectInfo)), customTypes)
+        Dim serializer As New System.Xml.Serialization.XmlSerializer(GetType(List(Of ProjectInfo)), customTypes)
         Dim ms As New System.IO.MemoryStream
 
         Try
-            bf.Serialize(ms, e)
+            serializer.Serialize(ms, e)
             ms.Position = 0
             xDoc.Load(ms)
             Return xDoc.InnerXml
@@ -31,12 +31,10 @@ Partial Public Class Form1
 
         Dim customTypes(0 To 0) As Type
         customTypes(0) = GetType(ProjectInfo)
-        Dim bf As New System.Xml.Serialization.XmlSerializer(GetType(List(Of ProjectInfo)), customTypes)
+        Dim serializer As New System.Xml.Serialization.XmlSerializer(GetType(List(Of ProjectInfo)), customTypes)
         Dim r As System.Xml.XmlReader = System.Xml.XmlReader.Create(New System.IO.StringReader(inXmlString))
         Try
-            Dim ReadObject As Object
-            ReadObject = bf.Deserialize(r)
-            ReadList = CType(ReadObject, List(Of ProjectInfo))
+            ReadList = CType(serializer.Deserialize(r), List(Of ProjectInfo))
         Catch ex As Exception
             Throw
 
