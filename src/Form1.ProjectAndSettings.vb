@@ -592,11 +592,11 @@ Partial Public Class Form1
     End Sub
 
     'Text zum Anhang in Messagebody addieren mit kleinen Ausnahmen
-    Private Sub AppendMailText(ByRef sDate As String, ByVal sNew As String)
-        If sDate = String.Empty Then
-            sDate = My.Resources.str37 & sNew
+    Private Sub AppendMailText(ByRef sData As String, ByVal sNew As String)
+        If sData = String.Empty Then
+            sData = My.Resources.str37 & sNew
         Else
-            sDate &= My.Resources.str38 & sNew
+            sData &= My.Resources.str38 & sNew
         End If
     End Sub
 
