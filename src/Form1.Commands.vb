@@ -20,7 +20,7 @@ Partial Public Class Form1
             Dim RelativeCoordinates As Kinematics.Pose
             If GetResultPanel().Visible = False Then Exit Sub
 
-            CoordArry = Split(Clipboard.GetText, Chr(13) + Chr(10))
+            CoordArry = Split(Clipboard.GetText, vbCrLf)
             For Each FullCoordinate In CoordArry
                 If FullCoordinate = String.Empty Then Exit Sub
                 ' A row without angles gets none, not the previous row's.
