@@ -17,7 +17,7 @@ Partial Public Class Form1
             Dim mini As Double
             Dim minid As Integer
             Dim DTemp As Double
-            Dim naheliegend As Kinematics.Pose
+            Dim reference As Kinematics.Pose
             Dim stepSize As Double
             Dim offset As Kinematics.Pose
             For i = 1 To Kinematics.LinkCount
@@ -27,7 +27,7 @@ Partial Public Class Form1
                     ' Points already taken are overwritten with StartPose below, and this check
                     ' keeps them out.
                     If Not Kinematics.JointPoses(j).PositionX = Kinematics.StartPose.PositionX Or Not Kinematics.JointPoses(j).PositionY = Kinematics.StartPose.PositionY Or Not Kinematics.JointPoses(j).PositionZ = Kinematics.StartPose.PositionZ Then
-                        DTemp = Kinematics.PositionDistance(Kinematics.JointPoses(j), naheliegend)
+                        DTemp = Kinematics.PositionDistance(Kinematics.JointPoses(j), reference)
                         ' The test is strictly greater, so the farthest point wins and ties keep
                         ' the lower index. If no point qualifies, minid keeps its value from the
                         ' previous round.
@@ -39,7 +39,7 @@ Partial Public Class Form1
                 Next j
                 ' The chosen point becomes the reference for the next round, so each next point is
                 ' the one farthest from the last one taken.
-                naheliegend = Kinematics.JointPoses(minid)
+                reference = Kinematics.JointPoses(minid)
                 ' Keeps the point's original index as text. It is turned back with CInt further
                 ' down, so results land at the point's original slot in RobotSamples.
                 _slotUnits(i) = CStr(minid)
