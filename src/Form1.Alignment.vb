@@ -497,7 +497,7 @@ Partial Public Class Form1
             Dim Readdot() As String
 
             readText = System.IO.File.ReadAllLines(CheckFile)
-            Dim akt As String = String.Empty
+            Dim pointName As String = String.Empty
             For Each s As String In readText
                 s = s.Trim
                 If s.StartsWith("//") Then
@@ -511,20 +511,20 @@ Partial Public Class Form1
                         ' name is the text of the following word up to its "=".
                         If Readdot(0).ToLower = "on" Or Readdot(1).ToLower = "on" OrElse Readdot(2).ToLower = "on" Then
                             If Readdot(0).ToLower = "on" Then
-                                akt = Mid(Readdot(1), 1, InStr(Readdot(1), "=") - 1).Trim
+                                pointName = Mid(Readdot(1), 1, InStr(Readdot(1), "=") - 1).Trim
 
                             ElseIf Readdot(1).ToLower = "on" Then
-                                akt = Mid(Readdot(2), 1, InStr(Readdot(2), "=") - 1).Trim
+                                pointName = Mid(Readdot(2), 1, InStr(Readdot(2), "=") - 1).Trim
 
                             ElseIf Readdot(2).ToLower = "on" Then
-                                akt = Mid(Readdot(3), 1, InStr(Readdot(3), "=") - 1).Trim
+                                pointName = Mid(Readdot(3), 1, InStr(Readdot(3), "=") - 1).Trim
 
                             End If
                             ' Everything after the first "{" is parsed. Without a "{", InStr
                             ' returns 0 and the whole line is passed.
-                            Dim E3 As Kinematics.QuaternionPose = Kinematics.ParseQuaternionPose(Mid(s, InStr(s, "{") + 1))
-                            Dim xd As Kinematics.Pose = Kinematics.FromQuaternionPose(E3)
-                            AddMeasurementRow(akt, xd.PositionX, xd.PositionY, xd.PositionZ, xd.AngleX, xd.AngleY, xd.AngleZ)
+                            Dim parsedQuaternion As Kinematics.QuaternionPose = Kinematics.ParseQuaternionPose(Mid(s, InStr(s, "{") + 1))
+                            Dim parsedPose As Kinematics.Pose = Kinematics.FromQuaternionPose(parsedQuaternion)
+                            AddMeasurementRow(pointName, parsedPose.PositionX, parsedPose.PositionY, parsedPose.PositionZ, parsedPose.AngleX, parsedPose.AngleY, parsedPose.AngleZ)
                         End If
                     Catch e As Exception
 
@@ -538,7 +538,7 @@ Partial Public Class Form1
     Private Sub LoadKeyValuePoints(ByVal CheckFile As String)
         Dim readText As String()
         Dim Readdot() As String
-        Dim akt As String
+        Dim pointName As String
         Try
             If Not System.IO.File.Exists(CheckFile) Then
                 Exit Sub
@@ -551,16 +551,16 @@ Partial Public Class Form1
                 ' Readdot(3) is needed, and a missing one aborts the rest of the file.
                 If Readdot.Length > 2 AndAlso (Readdot(0).ToUpper = StringTable.abr(534144213) Or Readdot(1).ToUpper = StringTable.abr(534144213) Or Readdot(2).ToUpper = StringTable.abr(534144213)) Then
                     If Readdot(0).ToUpper = StringTable.abr(534144213) Then
-                        akt = Readdot(1).Trim
+                        pointName = Readdot(1).Trim
                     ElseIf Readdot(1).ToUpper = StringTable.abr(534144213) Then
-                        akt = Readdot(2).Trim
+                        pointName = Readdot(2).Trim
                     ElseIf Readdot(2).ToUpper = StringTable.abr(534144213) Then
-                        akt = Readdot(3).Trim
+                        pointName = Readdot(3).Trim
                     End If
                     ' Takes the text after the first "{", replaces any further "{" with spaces and
                     ' trims it.
-                    Dim xd As Kinematics.Pose = Kinematics.ParsePose(Mid(s, InStr(s, "{") + 1).Replace("{"c, " "c).Trim)
-                    AddMeasurementRow(akt, xd.PositionX, xd.PositionY, xd.PositionZ, xd.AngleX, xd.AngleY, xd.AngleZ)
+                    Dim parsedPose As Kinematics.Pose = Kinematics.ParsePose(Mid(s, InStr(s, "{") + 1).Replace("{"c, " "c).Trim)
+                    AddMeasurementRow(pointName, parsedPose.PositionX, parsedPose.PositionY, parsedPose.PositionZ, parsedPose.AngleX, parsedPose.AngleY, parsedPose.AngleZ)
                 End If
             Next
         Catch ex As Exception
