@@ -261,15 +261,15 @@ Partial Public Class Form1
         'Graph Drawing
         '-> Vertical positive Axis
         e.DrawLine(Pens.LightGray, 0, posy0ProjDist, w, posy0ProjDist)
-        Dim idrw As Single = lstep
+        Dim gridValue As Single = lstep
         Dim sz As SizeF = e.MeasureString("0", Me.Font)
         Dim txtheight As Integer = CInt(sz.Height)
         ' Grid lines run from one step up to, but not including, ProjDist. The zero line is drawn
         ' separately.
-        Do While idrw < ProjDist    'Draw if displayed value is below Actual Prj distance
-            e.DrawLine(Pens.LightGray, 0, CInt(posy0ProjDist - lw * 100 * idrw), w, CInt(posy0ProjDist - lw * 100 * idrw))
-            e.DrawString(idrw.ToString & " m", Me.Font, Brushes.LightGray, 3, CInt(posy0ProjDist - lw * 100 * idrw) - txtheight)
-            idrw = idrw + lstep
+        Do While gridValue < ProjDist    'Draw if displayed value is below Actual Prj distance
+            e.DrawLine(Pens.LightGray, 0, CInt(posy0ProjDist - lw * 100 * gridValue), w, CInt(posy0ProjDist - lw * 100 * gridValue))
+            e.DrawString(gridValue.ToString & " m", Me.Font, Brushes.LightGray, 3, CInt(posy0ProjDist - lw * 100 * gridValue) - txtheight)
+            gridValue = gridValue + lstep
         Loop
         e.DrawLine(Pens.LightGray, 0, 0, 0, h)
         e.DrawLine(Pens.LightGray, w - 1, 0, w - 1, h)
@@ -277,11 +277,11 @@ Partial Public Class Form1
         e.DrawString("0 m", Me.Font, Brushes.LightGray, 3, posy0ProjDist - txtheight)
         '-> Vertical negative Axis
         If LargeT = False Then
-            idrw = lstep
-            Do While idrw < ProjDist    'Draw if displayed value is below Actual Prj distance
-                e.DrawLine(Pens.LightGray, 0, CInt(posy0ProjDist + lw * 100 * idrw), w, CInt(posy0ProjDist + lw * 100 * idrw))
-                e.DrawString("-" & idrw.ToString & " m", Me.Font, Brushes.LightGray, 3, CInt(posy0ProjDist + lw * 100 * idrw) - txtheight)
-                idrw = idrw + lstep
+            gridValue = lstep
+            Do While gridValue < ProjDist    'Draw if displayed value is below Actual Prj distance
+                e.DrawLine(Pens.LightGray, 0, CInt(posy0ProjDist + lw * 100 * gridValue), w, CInt(posy0ProjDist + lw * 100 * gridValue))
+                e.DrawString("-" & gridValue.ToString & " m", Me.Font, Brushes.LightGray, 3, CInt(posy0ProjDist + lw * 100 * gridValue) - txtheight)
+                gridValue = gridValue + lstep
             Loop
         End If
 
