@@ -286,10 +286,10 @@ Partial Public Class Form1
         End If
 
         'Draw Points and analyze lngth
-        Dim tgrp As SolidBrush = New SolidBrush(Color.FromArgb(255, 190, 90))
-        Dim tgr As SolidBrush = New SolidBrush(Color.FromArgb(218, 75, 75))
-        Dim tgrpX As SolidBrush = New SolidBrush(Color.FromArgb(102, 197, 90))
-        Dim tgrpY As SolidBrush = New SolidBrush(Color.FromArgb(89, 134, 201))
+        Dim distanceBrush As SolidBrush = New SolidBrush(Color.FromArgb(255, 190, 90))
+        Dim xBrush As SolidBrush = New SolidBrush(Color.FromArgb(218, 75, 75))
+        Dim yBrush As SolidBrush = New SolidBrush(Color.FromArgb(102, 197, 90))
+        Dim zBrush As SolidBrush = New SolidBrush(Color.FromArgb(89, 134, 201))
         Dim cp As New GraphicsPath   'For Current Pose
         Dim cpX As New GraphicsPath   'For Current Pose
         Dim cpY As New GraphicsPath   'For Current Pose
@@ -323,16 +323,16 @@ Partial Public Class Form1
 
             'Draw Point and Tags
             If LargeT Then
-                e.FillEllipse(tgrp, PointsCp(idx).X - 3, PointsCp(idx).Y - 3, 6, 6) 'Big Tg
+                e.FillEllipse(distanceBrush, PointsCp(idx).X - 3, PointsCp(idx).Y - 3, 6, 6) 'Big Tg
                 If AllTagsOk Then 'Write tag
                     e.DrawString(LabelNames(idx), Me.Font, Brushes.Black, PointsCp(idx).X - 3, PointsCp(idx).Y - txtheight - 3)
                 Else
                     e.DrawString(idx.ToString, Me.Font, Brushes.Black, PointsCp(idx).X - 3, PointsCp(idx).Y - txtheight - 3)
                 End If
             Else
-                e.FillEllipse(tgrpY, PointsCZ(idx).X - 3, PointsCZ(idx).Y - 3, 6, 6)
-                e.FillEllipse(tgrpX, PointsCY(idx).X - 3, PointsCY(idx).Y - 3, 6, 6)
-                e.FillEllipse(tgr, PointsCX(idx).X - 3, PointsCX(idx).Y - 3, 6, 6)
+                e.FillEllipse(zBrush, PointsCZ(idx).X - 3, PointsCZ(idx).Y - 3, 6, 6)
+                e.FillEllipse(yBrush, PointsCY(idx).X - 3, PointsCY(idx).Y - 3, 6, 6)
+                e.FillEllipse(xBrush, PointsCX(idx).X - 3, PointsCX(idx).Y - 3, 6, 6)
                 Dim tmpminval As Integer = 10000
                 If PointsCX(idx).Y < tmpminval Then tmpminval = PointsCX(idx).Y
                 If PointsCY(idx).Y < tmpminval Then tmpminval = PointsCY(idx).Y
@@ -361,13 +361,13 @@ Partial Public Class Form1
         cpY.AddLines(PointsCY)
         cpZ.AddLines(PointsCZ)
         If LargeT Then
-            e.DrawPath(New Pen(tgrp, 1), cp)
+            e.DrawPath(New Pen(distanceBrush, 1), cp)
         Else
-            e.DrawPath(New Pen(tgr, 1), cpX)
-            e.DrawPath(New Pen(tgrpX, 1), cpY)
-            e.DrawPath(New Pen(tgrpY, 1), cpZ)
+            e.DrawPath(New Pen(xBrush, 1), cpX)
+            e.DrawPath(New Pen(yBrush, 1), cpY)
+            e.DrawPath(New Pen(zBrush, 1), cpZ)
         End If
-        For Each chartTool As IDisposable In New IDisposable() {tgrp, tgr, tgrpX, tgrpY, cp, cpX, cpY, cpZ}
+        For Each chartTool As IDisposable In New IDisposable() {distanceBrush, xBrush, yBrush, zBrush, cp, cpX, cpY, cpZ}
             chartTool.Dispose()
         Next
     End Sub
