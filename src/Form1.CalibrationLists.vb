@@ -188,7 +188,7 @@ Partial Public Class Form1
     ''' </summary>
     ''' <remarks></remarks>
     Private Function CalibrationReadyToCheck() As Boolean
-        ' OrElse skips the question when pp() is False, so no dialog appears unless there are
+        ' OrElse skips the question when AllowEmpty is False, so no dialog appears unless there are
         ' results to lose.
         Return Not GetChartPanel.AllowEmpty OrElse MessageBox.Show(Localizer.FormatTranslated(StringTable.abr(534144788), Nothing), Localizer.FormatTranslated(StringTable.abr(534144937), Nothing), MessageBoxButtons.YesNo, MessageBoxIcon.Question) = Windows.Forms.DialogResult.Yes
     End Function
