@@ -245,7 +245,6 @@ Partial Public Class Form1
         Dim bestError As Double = 100000
         Dim PX As Double = sr / RMD
         Dim origin As Kinematics.Pose = p4
-        Dim solution As Kinematics.Pose
         Dim xR As Double
         Dim bestPose As Kinematics.Pose
         For x1 = 0 To RMD
@@ -268,7 +267,7 @@ Partial Public Class Form1
 
                     End If
                     '---------------------------------------------------------------------------------------------
-                    solution = Kinematics.SolveInverseKinematics()
+                    Kinematics.SolveInverseKinematics()
 
                     xR = Kinematics.MaxPositionError
                     If xR < bestError Then
@@ -293,7 +292,6 @@ Partial Public Class Form1
         Dim bestError As Double = 100000
         Dim PX As Double = sr / RMD
         Dim origin As Kinematics.Pose = p4
-        Dim solution As Kinematics.Pose
         Dim xR As Double
         Dim bestPose As Kinematics.Pose
         For x1 = 0 To RMD
@@ -309,7 +307,7 @@ Partial Public Class Form1
                         Throw New Exception(StringTable.abr(534136296))
                     End If
                     '---------------------------------------------------------------------------------------------
-                    solution = Kinematics.SolveInverseKinematics()
+                    Kinematics.SolveInverseKinematics()
                     xR = Kinematics.MaxPositionError
                     If xR < bestError Then
                         bestPose = p4
@@ -341,7 +339,7 @@ Partial Public Class Form1
                     Kinematics.JointPoses(1) = Kinematics.ComposePoses(_coordinateSlots(1), p4)
 
                     '---------------------------------------------------------------------------------------------
-                    Dim solution As Kinematics.Pose = Kinematics.SolveInverseKinematics()
+                    Kinematics.SolveInverseKinematics()
                     Dim xR As Double = 0
 
                     For i = 1 To Kinematics.LinkCount
