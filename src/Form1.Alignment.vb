@@ -17,7 +17,7 @@ Partial Public Class Form1
             Dim mini As Double
             Dim minid As Integer
             Dim DTemp As Double
-            Dim naheliegend As Kinematics.Pose
+            Dim reference As Kinematics.Pose
             Dim stepSize As Double
             Dim offset As Kinematics.Pose
             For i = 1 To Kinematics.LinkCount
@@ -27,7 +27,7 @@ Partial Public Class Form1
                     ' Points already taken are overwritten with StartPose below, and this check
                     ' keeps them out.
                     If Not Kinematics.JointPoses(j).PositionX = Kinematics.StartPose.PositionX Or Not Kinematics.JointPoses(j).PositionY = Kinematics.StartPose.PositionY Or Not Kinematics.JointPoses(j).PositionZ = Kinematics.StartPose.PositionZ Then
-                        DTemp = Kinematics.PositionDistance(Kinematics.JointPoses(j), naheliegend)
+                        DTemp = Kinematics.PositionDistance(Kinematics.JointPoses(j), reference)
                         ' The test is strictly greater, so the farthest point wins and ties keep
                         ' the lower index. If no point qualifies, minid keeps its value from the
                         ' previous round.
@@ -39,7 +39,7 @@ Partial Public Class Form1
                 Next j
                 ' The chosen point becomes the reference for the next round, so each next point is
                 ' the one farthest from the last one taken.
-                naheliegend = Kinematics.JointPoses(minid)
+                reference = Kinematics.JointPoses(minid)
                 ' Keeps the point's original index as text. It is turned back with CInt further
                 ' down, so results land at the point's original slot in RobotSamples.
                 _slotUnits(i) = CStr(minid)
@@ -245,7 +245,6 @@ Partial Public Class Form1
         Dim bestError As Double = 100000
         Dim PX As Double = sr / RMD
         Dim origin As Kinematics.Pose = p4
-        Dim solution As Kinematics.Pose
         Dim xR As Double
         Dim bestPose As Kinematics.Pose
         For x1 = 0 To RMD
@@ -268,7 +267,7 @@ Partial Public Class Form1
 
                     End If
                     '---------------------------------------------------------------------------------------------
-                    solution = Kinematics.SolveInverseKinematics()
+                    Kinematics.SolveInverseKinematics()
 
                     xR = Kinematics.MaxPositionError
                     If xR < bestError Then
@@ -293,7 +292,6 @@ Partial Public Class Form1
         Dim bestError As Double = 100000
         Dim PX As Double = sr / RMD
         Dim origin As Kinematics.Pose = p4
-        Dim solution As Kinematics.Pose
         Dim xR As Double
         Dim bestPose As Kinematics.Pose
         For x1 = 0 To RMD
@@ -309,7 +307,7 @@ Partial Public Class Form1
                         Throw New Exception(StringTable.abr(534136296))
                     End If
                     '---------------------------------------------------------------------------------------------
-                    solution = Kinematics.SolveInverseKinematics()
+                    Kinematics.SolveInverseKinematics()
                     xR = Kinematics.MaxPositionError
                     If xR < bestError Then
                         bestPose = p4
@@ -341,7 +339,7 @@ Partial Public Class Form1
                     Kinematics.JointPoses(1) = Kinematics.ComposePoses(_coordinateSlots(1), p4)
 
                     '---------------------------------------------------------------------------------------------
-                    Dim solution As Kinematics.Pose = Kinematics.SolveInverseKinematics()
+                    Kinematics.SolveInverseKinematics()
                     Dim xR As Double = 0
 
                     For i = 1 To Kinematics.LinkCount
@@ -497,7 +495,7 @@ Partial Public Class Form1
             Dim Readdot() As String
 
             readText = System.IO.File.ReadAllLines(CheckFile)
-            Dim akt As String = String.Empty
+            Dim pointName As String = String.Empty
             For Each s As String In readText
                 s = s.Trim
                 If s.StartsWith("//") Then
@@ -511,20 +509,20 @@ Partial Public Class Form1
                         ' name is the text of the following word up to its "=".
                         If Readdot(0).ToLower = "on" Or Readdot(1).ToLower = "on" OrElse Readdot(2).ToLower = "on" Then
                             If Readdot(0).ToLower = "on" Then
-                                akt = Mid(Readdot(1), 1, InStr(Readdot(1), "=") - 1).Trim
+                                pointName = Mid(Readdot(1), 1, InStr(Readdot(1), "=") - 1).Trim
 
                             ElseIf Readdot(1).ToLower = "on" Then
-                                akt = Mid(Readdot(2), 1, InStr(Readdot(2), "=") - 1).Trim
+                                pointName = Mid(Readdot(2), 1, InStr(Readdot(2), "=") - 1).Trim
 
                             ElseIf Readdot(2).ToLower = "on" Then
-                                akt = Mid(Readdot(3), 1, InStr(Readdot(3), "=") - 1).Trim
+                                pointName = Mid(Readdot(3), 1, InStr(Readdot(3), "=") - 1).Trim
 
                             End If
                             ' Everything after the first "{" is parsed. Without a "{", InStr
                             ' returns 0 and the whole line is passed.
-                            Dim E3 As Kinematics.QuaternionPose = Kinematics.ParseQuaternionPose(Mid(s, InStr(s, "{") + 1))
-                            Dim xd As Kinematics.Pose = Kinematics.FromQuaternionPose(E3)
-                            AddMeasurementRow(akt, xd.PositionX, xd.PositionY, xd.PositionZ, xd.AngleX, xd.AngleY, xd.AngleZ)
+                            Dim parsedQuaternion As Kinematics.QuaternionPose = Kinematics.ParseQuaternionPose(Mid(s, InStr(s, "{") + 1))
+                            Dim parsedPose As Kinematics.Pose = Kinematics.FromQuaternionPose(parsedQuaternion)
+                            AddMeasurementRow(pointName, parsedPose.PositionX, parsedPose.PositionY, parsedPose.PositionZ, parsedPose.AngleX, parsedPose.AngleY, parsedPose.AngleZ)
                         End If
                     Catch e As Exception
 
@@ -538,7 +536,7 @@ Partial Public Class Form1
     Private Sub LoadKeyValuePoints(ByVal CheckFile As String)
         Dim readText As String()
         Dim Readdot() As String
-        Dim akt As String
+        Dim pointName As String
         Try
             If Not System.IO.File.Exists(CheckFile) Then
                 Exit Sub
@@ -551,16 +549,16 @@ Partial Public Class Form1
                 ' Readdot(3) is needed, and a missing one aborts the rest of the file.
                 If Readdot.Length > 2 AndAlso (Readdot(0).ToUpper = StringTable.abr(534144213) Or Readdot(1).ToUpper = StringTable.abr(534144213) Or Readdot(2).ToUpper = StringTable.abr(534144213)) Then
                     If Readdot(0).ToUpper = StringTable.abr(534144213) Then
-                        akt = Readdot(1).Trim
+                        pointName = Readdot(1).Trim
                     ElseIf Readdot(1).ToUpper = StringTable.abr(534144213) Then
-                        akt = Readdot(2).Trim
+                        pointName = Readdot(2).Trim
                     ElseIf Readdot(2).ToUpper = StringTable.abr(534144213) Then
-                        akt = Readdot(3).Trim
+                        pointName = Readdot(3).Trim
                     End If
                     ' Takes the text after the first "{", replaces any further "{" with spaces and
                     ' trims it.
-                    Dim xd As Kinematics.Pose = Kinematics.ParsePose(Mid(s, InStr(s, "{") + 1).Replace("{"c, " "c).Trim)
-                    AddMeasurementRow(akt, xd.PositionX, xd.PositionY, xd.PositionZ, xd.AngleX, xd.AngleY, xd.AngleZ)
+                    Dim parsedPose As Kinematics.Pose = Kinematics.ParsePose(Mid(s, InStr(s, "{") + 1).Replace("{"c, " "c).Trim)
+                    AddMeasurementRow(pointName, parsedPose.PositionX, parsedPose.PositionY, parsedPose.PositionZ, parsedPose.AngleX, parsedPose.AngleY, parsedPose.AngleZ)
                 End If
             Next
         Catch ex As Exception

@@ -182,31 +182,31 @@ Partial Public Class Form1
     'To add a new entry to the Run Results List
     Private Sub AddMeasurementRow(ByVal Ln As String, ByVal X As Double, ByVal Y As Double, ByVal Z As Double, ByVal dX As Double, ByVal dY As Double, ByVal dZ As Double)
         'Adds a new Run Results List Line
-        Dim RLVI As New ListViewItem(Ln)
-        RLVI.SubItems.Add(X.ToString(_valueFormat))
-        RLVI.SubItems.Add(Y.ToString(_valueFormat))
-        RLVI.SubItems.Add(Z.ToString(_valueFormat))
-        RLVI.SubItems.Add(dX.ToString(AngleFormat))
-        RLVI.SubItems.Add(dY.ToString(AngleFormat))
-        RLVI.SubItems.Add(dZ.ToString(AngleFormat))
-        RLVI.SubItems.Add(X.ToString)
-        RLVI.SubItems.Add(Y.ToString)
-        RLVI.SubItems.Add(Z.ToString)
-        RLVI.SubItems.Add(dX.ToString)
-        RLVI.SubItems.Add(dY.ToString)
-        RLVI.SubItems.Add(dZ.ToString)
-        GetHistoryList().Items.Add(RLVI)
+        Dim item As New ListViewItem(Ln)
+        item.SubItems.Add(X.ToString(_valueFormat))
+        item.SubItems.Add(Y.ToString(_valueFormat))
+        item.SubItems.Add(Z.ToString(_valueFormat))
+        item.SubItems.Add(dX.ToString(AngleFormat))
+        item.SubItems.Add(dY.ToString(AngleFormat))
+        item.SubItems.Add(dZ.ToString(AngleFormat))
+        item.SubItems.Add(X.ToString)
+        item.SubItems.Add(Y.ToString)
+        item.SubItems.Add(Z.ToString)
+        item.SubItems.Add(dX.ToString)
+        item.SubItems.Add(dY.ToString)
+        item.SubItems.Add(dZ.ToString)
+        GetHistoryList().Items.Add(item)
     End Sub
     Private Sub AddSummaryRow(ByVal Ln As String, ByVal X As Double, ByVal Y As Double, ByVal Z As Double)
         'Adds a new Run Results List Line (For Residuals display only)
-        Dim RLVI As New ListViewItem(Ln)
-        RLVI.SubItems.Add(X.ToString(_valueFormat))
-        RLVI.SubItems.Add(Y.ToString(_valueFormat))
-        RLVI.SubItems.Add(Z.ToString(_valueFormat))
-        RLVI.SubItems.Add(X.ToString)
-        RLVI.SubItems.Add(Y.ToString)
-        RLVI.SubItems.Add(Z.ToString)
-        GetResultList().Items.Add(RLVI)
+        Dim item As New ListViewItem(Ln)
+        item.SubItems.Add(X.ToString(_valueFormat))
+        item.SubItems.Add(Y.ToString(_valueFormat))
+        item.SubItems.Add(Z.ToString(_valueFormat))
+        item.SubItems.Add(X.ToString)
+        item.SubItems.Add(Y.ToString)
+        item.SubItems.Add(Z.ToString)
+        GetResultList().Items.Add(item)
     End Sub
     Private Sub DrawChartOnPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
         ' The painted control's own size sets the chart area.
@@ -261,15 +261,15 @@ Partial Public Class Form1
         'Graph Drawing
         '-> Vertical positive Axis
         e.DrawLine(Pens.LightGray, 0, posy0ProjDist, w, posy0ProjDist)
-        Dim idrw As Single = lstep
+        Dim gridValue As Single = lstep
         Dim sz As SizeF = e.MeasureString("0", Me.Font)
         Dim txtheight As Integer = CInt(sz.Height)
         ' Grid lines run from one step up to, but not including, ProjDist. The zero line is drawn
         ' separately.
-        Do While idrw < ProjDist    'Draw if displayed value is below Actual Prj distance
-            e.DrawLine(Pens.LightGray, 0, CInt(posy0ProjDist - lw * 100 * idrw), w, CInt(posy0ProjDist - lw * 100 * idrw))
-            e.DrawString(idrw.ToString & " m", Me.Font, Brushes.LightGray, 3, CInt(posy0ProjDist - lw * 100 * idrw) - txtheight)
-            idrw = idrw + lstep
+        Do While gridValue < ProjDist    'Draw if displayed value is below Actual Prj distance
+            e.DrawLine(Pens.LightGray, 0, CInt(posy0ProjDist - lw * 100 * gridValue), w, CInt(posy0ProjDist - lw * 100 * gridValue))
+            e.DrawString(gridValue.ToString & " m", Me.Font, Brushes.LightGray, 3, CInt(posy0ProjDist - lw * 100 * gridValue) - txtheight)
+            gridValue = gridValue + lstep
         Loop
         e.DrawLine(Pens.LightGray, 0, 0, 0, h)
         e.DrawLine(Pens.LightGray, w - 1, 0, w - 1, h)
@@ -277,19 +277,19 @@ Partial Public Class Form1
         e.DrawString("0 m", Me.Font, Brushes.LightGray, 3, posy0ProjDist - txtheight)
         '-> Vertical negative Axis
         If LargeT = False Then
-            idrw = lstep
-            Do While idrw < ProjDist    'Draw if displayed value is below Actual Prj distance
-                e.DrawLine(Pens.LightGray, 0, CInt(posy0ProjDist + lw * 100 * idrw), w, CInt(posy0ProjDist + lw * 100 * idrw))
-                e.DrawString("-" & idrw.ToString & " m", Me.Font, Brushes.LightGray, 3, CInt(posy0ProjDist + lw * 100 * idrw) - txtheight)
-                idrw = idrw + lstep
+            gridValue = lstep
+            Do While gridValue < ProjDist    'Draw if displayed value is below Actual Prj distance
+                e.DrawLine(Pens.LightGray, 0, CInt(posy0ProjDist + lw * 100 * gridValue), w, CInt(posy0ProjDist + lw * 100 * gridValue))
+                e.DrawString("-" & gridValue.ToString & " m", Me.Font, Brushes.LightGray, 3, CInt(posy0ProjDist + lw * 100 * gridValue) - txtheight)
+                gridValue = gridValue + lstep
             Loop
         End If
 
         'Draw Points and analyze lngth
-        Dim tgrp As SolidBrush = New SolidBrush(Color.FromArgb(255, 190, 90))
-        Dim tgr As SolidBrush = New SolidBrush(Color.FromArgb(218, 75, 75))
-        Dim tgrpX As SolidBrush = New SolidBrush(Color.FromArgb(102, 197, 90))
-        Dim tgrpY As SolidBrush = New SolidBrush(Color.FromArgb(89, 134, 201))
+        Dim distanceBrush As SolidBrush = New SolidBrush(Color.FromArgb(255, 190, 90))
+        Dim xBrush As SolidBrush = New SolidBrush(Color.FromArgb(218, 75, 75))
+        Dim yBrush As SolidBrush = New SolidBrush(Color.FromArgb(102, 197, 90))
+        Dim zBrush As SolidBrush = New SolidBrush(Color.FromArgb(89, 134, 201))
         Dim cp As New GraphicsPath   'For Current Pose
         Dim cpX As New GraphicsPath   'For Current Pose
         Dim cpY As New GraphicsPath   'For Current Pose
@@ -323,16 +323,16 @@ Partial Public Class Form1
 
             'Draw Point and Tags
             If LargeT Then
-                e.FillEllipse(tgrp, PointsCp(idx).X - 3, PointsCp(idx).Y - 3, 6, 6) 'Big Tg
+                e.FillEllipse(distanceBrush, PointsCp(idx).X - 3, PointsCp(idx).Y - 3, 6, 6) 'Big Tg
                 If AllTagsOk Then 'Write tag
                     e.DrawString(LabelNames(idx), Me.Font, Brushes.Black, PointsCp(idx).X - 3, PointsCp(idx).Y - txtheight - 3)
                 Else
                     e.DrawString(idx.ToString, Me.Font, Brushes.Black, PointsCp(idx).X - 3, PointsCp(idx).Y - txtheight - 3)
                 End If
             Else
-                e.FillEllipse(tgrpY, PointsCZ(idx).X - 3, PointsCZ(idx).Y - 3, 6, 6)
-                e.FillEllipse(tgrpX, PointsCY(idx).X - 3, PointsCY(idx).Y - 3, 6, 6)
-                e.FillEllipse(tgr, PointsCX(idx).X - 3, PointsCX(idx).Y - 3, 6, 6)
+                e.FillEllipse(zBrush, PointsCZ(idx).X - 3, PointsCZ(idx).Y - 3, 6, 6)
+                e.FillEllipse(yBrush, PointsCY(idx).X - 3, PointsCY(idx).Y - 3, 6, 6)
+                e.FillEllipse(xBrush, PointsCX(idx).X - 3, PointsCX(idx).Y - 3, 6, 6)
                 Dim tmpminval As Integer = 10000
                 If PointsCX(idx).Y < tmpminval Then tmpminval = PointsCX(idx).Y
                 If PointsCY(idx).Y < tmpminval Then tmpminval = PointsCY(idx).Y
@@ -361,13 +361,13 @@ Partial Public Class Form1
         cpY.AddLines(PointsCY)
         cpZ.AddLines(PointsCZ)
         If LargeT Then
-            e.DrawPath(New Pen(tgrp, 1), cp)
+            e.DrawPath(New Pen(distanceBrush, 1), cp)
         Else
-            e.DrawPath(New Pen(tgr, 1), cpX)
-            e.DrawPath(New Pen(tgrpX, 1), cpY)
-            e.DrawPath(New Pen(tgrpY, 1), cpZ)
+            e.DrawPath(New Pen(xBrush, 1), cpX)
+            e.DrawPath(New Pen(yBrush, 1), cpY)
+            e.DrawPath(New Pen(zBrush, 1), cpZ)
         End If
-        For Each chartTool As IDisposable In New IDisposable() {tgrp, tgr, tgrpX, tgrpY, cp, cpX, cpY, cpZ}
+        For Each chartTool As IDisposable In New IDisposable() {distanceBrush, xBrush, yBrush, zBrush, cp, cpX, cpY, cpZ}
             chartTool.Dispose()
         Next
     End Sub
