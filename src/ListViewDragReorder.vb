@@ -15,13 +15,13 @@ Module ListViewDragReorder
 
     Private Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hWnd As Integer, ByVal msg As Integer, ByVal wParam As Integer, ByRef lParam As Object) As Integer
 
-    Public Sub ReorderDroppedItems(ByVal e As ListView, ByVal i As System.Windows.Forms.DragEventArgs)
+    Public Sub ReorderDroppedItems(ByVal listView As ListView, ByVal e As System.Windows.Forms.DragEventArgs)
         tmrLVScroll.Enabled = False
         'If all is well... (a drop of other data, such as files, moves no item)
-        If Not e.SelectedItems.Count = 0 AndAlso i.Data.GetDataPresent(StringTable.abr(534129954)) Then
+        If Not listView.SelectedItems.Count = 0 AndAlso e.Data.GetDataPresent(StringTable.abr(534129954)) Then
             'Locate the dragged item in the ListView based upon the
             'coordinates of the cursor relative to the ListView's workspace.
-            Dim targetItem As ListViewItem = e.GetItemAt(e.PointToClient(New Point(i.X, i.Y)).X, e.PointToClient(New Point(i.X, i.Y)).Y)
+            Dim targetItem As ListViewItem = listView.GetItemAt(listView.PointToClient(New Point(e.X, e.Y)).X, listView.PointToClient(New Point(e.X, e.Y)).Y)
 
             If Not targetItem Is Nothing Then
                 Dim savedView As View = View.LargeIcon
@@ -30,17 +30,17 @@ Module ListViewDragReorder
 
                 ' A VB array bound is the last index, so this holds Count + 1 slots and only the
                 ' first Count are filled.
-                Dim draggedItems(e.SelectedItems.Count) As ListViewItem
+                Dim draggedItems(listView.SelectedItems.Count) As ListViewItem
 
                 Dim itemIndex As Integer
 
                 ' Take a copy of the selection first, because the Insert and Remove calls below
                 ' change SelectedItems while the loop runs.
-                For itemIndex = 0 To e.SelectedItems.Count - 1
-                    draggedItems(itemIndex) = e.SelectedItems.Item(itemIndex)
+                For itemIndex = 0 To listView.SelectedItems.Count - 1
+                    draggedItems(itemIndex) = listView.SelectedItems.Item(itemIndex)
                 Next
 
-                For itemIndex = 0 To e.SelectedItems.Count - 1
+                For itemIndex = 0 To listView.SelectedItems.Count - 1
 
                     Dim draggedItem As ListViewItem = draggedItems(itemIndex)
 
@@ -49,7 +49,7 @@ Module ListViewDragReorder
                     ' Dropping onto one of the dragged items ends the whole move, and any items
                     ' not yet moved stay where they are.
                     If insertIndex = draggedItem.Index Then
-                        e.Invalidate()
+                        listView.Invalidate()
                         Exit Sub
                     Else
                         ' When moving down, insert after the target, because removing the original
@@ -69,31 +69,31 @@ Module ListViewDragReorder
 
                         ' savedView is only used in this branch, and the view is always set back
                         ' to what it was.
-                        If e.View = View.LargeIcon Or e.View = View.SmallIcon Then
+                        If listView.View = View.LargeIcon Or listView.View = View.SmallIcon Then
                             'WORKAROUND FOR ListView FLICKER
-                            savedView = e.View
+                            savedView = listView.View
 
-                            e.Visible = False
+                            listView.Visible = False
 
-                            e.View = View.List
+                            listView.View = View.List
 
-                            e.Items.Insert(insertIndex, clonedItem)
+                            listView.Items.Insert(insertIndex, clonedItem)
 
-                            e.View = savedView
+                            listView.View = savedView
 
-                            e.Visible = True
+                            listView.Visible = True
                             '/WORKAROUND FOR ListView FLICKER
                         Else
-                            e.Items.Insert(insertIndex, clonedItem)
+                            listView.Items.Insert(insertIndex, clonedItem)
                         End If
 
-                        e.Items.Remove(draggedItem)
+                        listView.Items.Remove(draggedItem)
                         'Ensure that the newly inserted item is in view
-                        e.EnsureVisible(targetIndex)
+                        listView.EnsureVisible(targetIndex)
 
-                        e.Items(targetIndex).Selected = True
+                        listView.Items(targetIndex).Selected = True
 
-                        e.Focus()
+                        listView.Focus()
                     End If
                 Next
 
@@ -112,27 +112,27 @@ Module ListViewDragReorder
         Next
     End Sub
 
-    Public Sub HandleDragOver(ByVal e As ListView, ByVal i As System.Windows.Forms.DragEventArgs)
+    Public Sub HandleDragOver(ByVal listView As ListView, ByVal e As System.Windows.Forms.DragEventArgs)
         Dim clientPoint As New Point(0, 0)
 
         tmrLVScroll.Interval = 100
 
-        clientPoint.X = i.X
+        clientPoint.X = e.X
 
-        clientPoint.Y = i.Y
+        clientPoint.Y = e.Y
 
-        clientPoint = e.PointToClient(clientPoint)
+        clientPoint = listView.PointToClient(clientPoint)
 
-        dropTargetItem = e.GetItemAt(clientPoint.X, clientPoint.Y)
+        dropTargetItem = listView.GetItemAt(clientPoint.X, clientPoint.Y)
 
         ' The scroll band is half the font height. For example, with a 16 px font, the top and
         ' bottom 8 px start scrolling.
-        If clientPoint.Y <= e.Font.Height \ 2 Then
+        If clientPoint.Y <= listView.Font.Height \ 2 Then
             ' 0 and 1 are passed as the WM_VSCROLL wParam, scrolling one line up or down.
             scrollDirection = 0
 
             tmrLVScroll.Enabled = True
-        ElseIf clientPoint.Y >= (e.ClientSize.Height - e.Font.Height \ 2) Then
+        ElseIf clientPoint.Y >= (listView.ClientSize.Height - listView.Font.Height \ 2) Then
             scrollDirection = 1
 
             tmrLVScroll.Enabled = True
@@ -141,18 +141,18 @@ Module ListViewDragReorder
         End If
 
         ' Other data keeps the effect that DragEnter gave it.
-        If i.Data.GetDataPresent(StringTable.abr(534129954)) Then i.Effect = DragDropEffects.Move
+        If e.Data.GetDataPresent(StringTable.abr(534129954)) Then e.Effect = DragDropEffects.Move
 
-        clientPoint.X = i.X
+        clientPoint.X = e.X
 
-        clientPoint.Y = i.Y
+        clientPoint.Y = e.Y
 
-        clientPoint = e.PointToClient(clientPoint)
+        clientPoint = listView.PointToClient(clientPoint)
 
-        dropTargetItem = e.GetItemAt(clientPoint.X, clientPoint.Y)
+        dropTargetItem = listView.GetItemAt(clientPoint.X, clientPoint.Y)
 
         ' Drawing here is not kept, so the next repaint erases the marker.
-        Dim g As Graphics = e.CreateGraphics
+        Dim g As Graphics = listView.CreateGraphics
 
         Dim markerColor As Color = Color.Red
 
@@ -160,12 +160,12 @@ Module ListViewDragReorder
 
         Dim markerBrush As New SolidBrush(markerColor)
 
-        If e.Items.Count = 0 Or dropTargetItem Is Nothing Then
+        If listView.Items.Count = 0 Or dropTargetItem Is Nothing Then
             g.Dispose()
             markerPen.Dispose()
             markerBrush.Dispose()
             Exit Sub
-        ElseIf e.View = View.Details Or e.View = View.List Then
+        ElseIf listView.View = View.Details Or listView.View = View.List Then
             With dropTargetItem
 
                 ' The marker goes below the target when moving down and above it otherwise,
@@ -173,19 +173,19 @@ Module ListViewDragReorder
                 If .Index > dragStartIndex Then
                     Dim bounds As Rectangle = .Bounds
 
-                    g.DrawLine(markerPen, New Point(bounds.X, bounds.Y + bounds.Height), New Point(bounds.X + e.Bounds.Width, bounds.Y + bounds.Height))
+                    g.DrawLine(markerPen, New Point(bounds.X, bounds.Y + bounds.Height), New Point(bounds.X + listView.Bounds.Width, bounds.Y + bounds.Height))
 
                     g.FillPolygon(markerBrush, New Point() {New Point(bounds.X, bounds.Y + bounds.Height - 5), New Point(bounds.X + 5, bounds.Y + bounds.Height), New Point(bounds.X, bounds.Y + bounds.Height + 5)})
 
-                    g.FillPolygon(markerBrush, New Point() {New Point(e.Bounds.Width - 4, bounds.Y + bounds.Height - 5), New Point(e.Bounds.Width - 9, bounds.Y + bounds.Height), New Point(e.Bounds.Width - 4, bounds.Y + bounds.Height + 5)})
+                    g.FillPolygon(markerBrush, New Point() {New Point(listView.Bounds.Width - 4, bounds.Y + bounds.Height - 5), New Point(listView.Bounds.Width - 9, bounds.Y + bounds.Height), New Point(listView.Bounds.Width - 4, bounds.Y + bounds.Height + 5)})
                 Else
                     Dim bounds As Rectangle = .Bounds
 
-                    g.DrawLine(markerPen, New Point(bounds.X, bounds.Y), New Point(bounds.X + e.Bounds.Width, bounds.Y))
+                    g.DrawLine(markerPen, New Point(bounds.X, bounds.Y), New Point(bounds.X + listView.Bounds.Width, bounds.Y))
 
                     g.FillPolygon(markerBrush, New Point() {New Point(bounds.X, bounds.Y - 5), New Point(bounds.X + 5, bounds.Y), New Point(bounds.X, bounds.Y + 5)})
 
-                    g.FillPolygon(markerBrush, New Point() {New Point(e.Bounds.Width - 4, bounds.Y - 5), New Point(e.Bounds.Width - 9, bounds.Y), New Point(e.Bounds.Width - 4, bounds.Y + 5)})
+                    g.FillPolygon(markerBrush, New Point() {New Point(listView.Bounds.Width - 4, bounds.Y - 5), New Point(listView.Bounds.Width - 9, bounds.Y), New Point(listView.Bounds.Width - 4, bounds.Y + 5)})
                 End If
 
             End With
@@ -219,35 +219,35 @@ Module ListViewDragReorder
         ' The repaint happens only when the target changes. It clears the old marker without
         ' flickering on every DragOver.
         If Not IsNothing(dropTargetItem) AndAlso Not lastHighlightIndex = dropTargetItem.Index Then
-            e.BeginUpdate()
-            e.EndUpdate()
+            listView.BeginUpdate()
+            listView.EndUpdate()
             lastHighlightIndex = dropTargetItem.Index
         End If
 
     End Sub
 
-    Public Sub BeginItemDrag(ByVal e As ListView)
+    Public Sub BeginItemDrag(ByVal listView As ListView)
         ' At least one item must be selected, or Item(0) throws.
-        dragStartIndex = e.SelectedIndices.Item(0)
-        dragSourceListView = e
-        e.DoDragDrop(e.SelectedItems, DragDropEffects.Move)
+        dragStartIndex = listView.SelectedIndices.Item(0)
+        dragSourceListView = listView
+        listView.DoDragDrop(listView.SelectedItems, DragDropEffects.Move)
     End Sub
 
-    Public Sub InvalidateView(ByVal e As ListView)
+    Public Sub InvalidateView(ByVal listView As ListView)
         tmrLVScroll.Enabled = False
-        e.Invalidate()
+        listView.Invalidate()
     End Sub
 
-    Private Sub ScrollControl(ByRef e As Control, ByRef i As Integer)
+    Private Sub ScrollControl(ByRef target As Control, ByRef direction As Integer)
         Const WM_VSCROLL As Integer = &H115
         Try
             ' Errors are swallowed so a timer tick never throws.
-            SendMessage(e.Handle.ToInt32, WM_VSCROLL, i, VariantType.Null)
+            SendMessage(target.Handle.ToInt32, WM_VSCROLL, direction, VariantType.Null)
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub tmrLVScroll_Tick(ByVal e As Object, ByVal i As System.EventArgs) Handles tmrLVScroll.Tick
+    Private Sub tmrLVScroll_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles tmrLVScroll.Tick
         ' This scrolls the list where the drag started, not the list under the pointer.
         ScrollControl(dragSourceListView, scrollDirection)
     End Sub
