@@ -5,7 +5,7 @@ Imports System.ComponentModel
     Inherits ThemedButtonBase
     Private _img As Image
     Private _ThemeClass As String
-    Private _tp As Integer
+    Private _themePart As Integer
 
 #Region "CONSTRUCTOR"
     Public Sub New()
@@ -38,11 +38,11 @@ Imports System.ComponentModel
     End Sub
 
     Public Function GetVisualStylePart() As Integer
-        Return _tp
+        Return _themePart
     End Function
 
     Public Sub SetVisualStylePart(ByVal value As Integer)
-        _tp = value
+        _themePart = value
     End Sub
 
     Public Function GetImageList() As ImageList
@@ -554,11 +554,11 @@ ErrorHandler:
 
         ' The bounds are swapped, so a 2x3 input gives a 3x2 result.
         Dim r(mNC, mNR) As Double
-        For r3 As Integer = 0 To mNR
+        For row As Integer = 0 To mNR
             For c As Integer = 0 To mNC
-                r(c, r3) = m(r3, c)
+                r(c, row) = m(row, c)
             Next c
-        Next r3
+        Next row
 
         Return r
 
@@ -576,11 +576,11 @@ ErrorHandler:
 
         Dim r(mNR, mNC) As Double
 
-        For r4 As Integer = 0 To mNR
+        For row As Integer = 0 To mNR
             For c As Integer = 0 To mNC
-                r(r4, c) = m(r4, c) * aNum
+                r(row, c) = m(row, c) * aNum
             Next c
-        Next r4
+        Next row
 
         Return r
 
@@ -598,13 +598,13 @@ ErrorHandler:
 
         Dim r(mNR, mNC) As Double
 
-        For r4 As Integer = 0 To mNR
+        For row As Integer = 0 To mNR
             For c As Integer = 0 To mNC
                 ' Dividing a Double by zero does not raise. Elements become infinite, or NaN where
                 ' the element is also zero.
-                r(r4, c) = m(r4, c) / aNum
+                r(row, c) = m(row, c) / aNum
             Next c
-        Next r4
+        Next row
 
         Return r
 
@@ -625,11 +625,11 @@ ErrorHandler:
 
         Dim LengthHolder(NumCols) As Integer
 
-        For r0 As Integer = 0 To NumRows
+        For row As Integer = 0 To NumRows
 
             For c As Integer = 0 To NumCols
 
-                If r0 = 0 Then
+                If row = 0 Then
                     'first row stuff
                     LengthHolder(c) = 0
 
@@ -656,15 +656,15 @@ ErrorHandler:
 
                 End If
 
-                Dim r1 As String = Format(m(r0, c), "0.00000")
+                Dim valueText As String = Format(m(row, c), "0.00000")
 
 
-                If Mid(r1, 1, 1) = "-" Then
+                If Mid(valueText, 1, 1) = "-" Then
 
                     'check if less than length -1 for negs
                     ' Padded to the column width like a positive value, so every entry takes the
                     ' same width and the columns line up.
-                    Dim nLen As Long = Len(r1)
+                    Dim nLen As Long = Len(valueText)
                     If LengthHolder(c) >= nLen Then
                         For l As Integer = 1 To CInt(LengthHolder(c) - nLen)
                             tStr += " "
@@ -672,7 +672,7 @@ ErrorHandler:
                     End If
                 Else
                     'positive
-                    Dim nLen As Long = Len(r1)
+                    Dim nLen As Long = Len(valueText)
                     ' Positive values are left-padded with spaces to the column width.
                     If LengthHolder(c) > nLen Then
                         For l As Integer = 1 To CInt(LengthHolder(c) - nLen)
@@ -683,11 +683,11 @@ ErrorHandler:
 
 
                 ' Each value is preceded by a single space.
-                tStr = tStr + " " + Format(m(r0, c), "0.00000")
+                tStr = tStr + " " + Format(m(row, c), "0.00000")
 
             Next c
 
-            If r0 <> NumRows Then
+            If row <> NumRows Then
                 ' Rows are separated by a lone carriage return, and the last row gets none.
                 mStr = mStr + tStr + vbCr
                 tStr = String.Empty
@@ -697,7 +697,7 @@ ErrorHandler:
             mStr += tStr
             tStr = String.Empty
 
-        Next r0
+        Next row
 
         Return mStr
 
