@@ -525,9 +525,7 @@ ErrorHandler:
 
         ' Only 3x1 column matrices are accepted. For example, (3,4,0) gives 5.
         If (rNR = 2) AndAlso (rNC = 0) Then
-            Dim mag As Double
-            mag = System.Math.Sqrt((m(0, 0) * m(0, 0)) + (m(1, 0) * m(1, 0)) + (m(2, 0) * m(2, 0)))
-            Return mag
+            Return System.Math.Sqrt((m(0, 0) * m(0, 0)) + (m(1, 0) * m(1, 0)) + (m(2, 0) * m(2, 0)))
 
         Else
             Err.Raise(5018)

@@ -375,8 +375,7 @@ Module Kinematics
         parts(10) = StringTable.GetString(534130117)
         parts(11) = Format(source.AngleZ, angleFormat).Replace(DecimalSeparator, StringTable.GetString(534144289))
 
-        Dim text As String = String.Concat(parts)
-        Return text
+        Return String.Concat(parts)
     End Function
     Public Function SphericalPoseToString(ByVal source As SphericalPose) As String
         Dim parts(11) As String
@@ -394,8 +393,7 @@ Module Kinematics
         parts(10) = StringTable.GetString(534130082)
         parts(11) = Format(source.Twist, angleFormat).Replace(DecimalSeparator, StringTable.GetString(534144289))
 
-        Dim text As String = String.Concat(parts)
-        Return text
+        Return String.Concat(parts)
     End Function
     'Display alghoritm for a Pose
     Public Function PoseToStringZyx(ByVal source As Pose) As String
@@ -437,8 +435,7 @@ Module Kinematics
         parts(13) = Format(source.QuatZ, matrixFormat).Replace(DecimalSeparator, StringTable.GetString(534144289))
         parts(14) = StringTable.GetString(534129666)
 
-        Dim text As String = String.Concat(parts)
-        Return text
+        Return String.Concat(parts)
     End Function
     'from String to Pose
     Public Function ParsePose(ByVal text As String) As Pose
@@ -1237,8 +1234,7 @@ Module Kinematics
         End If
         ' nominalFrame is replaced by its inverse before the composition.
         InvertInPlace(nominalFrame)
-        Dim result As Pose = ComposePoses(measuredFrame, nominalFrame)
-        Return result
+        Return ComposePoses(measuredFrame, nominalFrame)
     End Function
 
     ''' <summary>
