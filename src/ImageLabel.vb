@@ -97,16 +97,16 @@ Friend NotInheritable Class ImageLabel
 
     Private Function GetTextFormatFlags(ByVal alignment As ContentAlignment, ByVal ellipsis As Boolean, ByVal mnemonic As Boolean) As System.Windows.Forms.TextFormatFlags
         Dim value As System.Windows.Forms.TextFormatFlags = TextFormatFlags.SingleLine
-        If ((CInt(alignment) And CInt(1792)) <> 0) Then
+        If ((CInt(alignment) And 1792) <> 0) Then
             value = value Or TextFormatFlags.Bottom
         End If
-        If ((CInt(alignment) And CInt(112)) <> 0) Then
+        If ((CInt(alignment) And 112) <> 0) Then
             value = value Or TextFormatFlags.VerticalCenter
         End If
-        If ((CInt(alignment) And CInt(1092)) <> 0) Then
+        If ((CInt(alignment) And 1092) <> 0) Then
             value = value Or TextFormatFlags.Right
         End If
-        If ((CInt(alignment) And CInt(546)) <> 0) Then
+        If ((CInt(alignment) And 546) <> 0) Then
             value = value Or TextFormatFlags.HorizontalCenter
         End If
         If (ellipsis = True) Then
