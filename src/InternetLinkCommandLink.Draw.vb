@@ -8,7 +8,7 @@ Partial Friend Module VisualStyleRendererExtensions
     Partial Private NotInheritable Class DrawBackgroundArgs
         Public Sub Draw(ByVal hdc As IntPtr)
             Dim area As New IntRect(0, 0, Me.Bounds.Width, Me.Bounds.Height)
-            Dim clip As Rectangle = Me.Target
+            Dim clip As Rectangle = Me.ClipBounds
             clip.Offset(-Me.Bounds.X, -Me.Bounds.Y)
             Dim clipArea As New IntRect(clip)
             DrawThemeBackground(Me.Renderer.Handle, hdc, Me.Renderer.Part, Me.Renderer.State, area, clipArea)

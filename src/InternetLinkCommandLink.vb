@@ -264,7 +264,7 @@ Partial Friend Module VisualStyleRendererExtensions
         Dim args As New DrawBackgroundArgs()
         args.Renderer = renderer
         args.Bounds = bounds
-        args.Target = clipBounds
+        args.ClipBounds = clipBounds
 
         DrawWithBuffer(args.Renderer, deviceContext, args.Bounds, New DrawCallback(AddressOf args.Draw))
     End Sub
@@ -387,7 +387,7 @@ Partial Friend Module VisualStyleRendererExtensions
     Partial Private NotInheritable Class DrawBackgroundArgs
         Public Renderer As VisualStyleRenderer
         Public Bounds As System.Drawing.Rectangle
-        Public Target As System.Drawing.Rectangle
+        Public ClipBounds As System.Drawing.Rectangle
     End Class
 
     Partial Private NotInheritable Class DrawImageListArgs
