@@ -90,13 +90,10 @@ Partial Public Class Form1
     Friend Shadows WithEvents CancelButton As OptionButton
     Friend WithEvents Flow8 As FlowLayoutPanel
     Friend WithEvents Caption32 As Label
-    Friend WithEvents DataSource As ControlHost
-    Friend WithEvents MainPanel As CommitLabel
     Friend WithEvents ChartLayout As TableLayoutPanel
     Friend WithEvents ApplyButton As OptionButton
     Friend WithEvents ChartButton As OptionButton
     Friend WithEvents ActionButton5 As OptionButton
-    Friend WithEvents SidePanel As CommitLabel
     Friend WithEvents LayoutTable As TableLayoutPanel
     Friend WithEvents ThresholdBox As TextBox
     Friend WithEvents ThresholdLabel As Label
@@ -130,7 +127,6 @@ Partial Public Class Form1
     Friend WithEvents Link1 As LinkLabel
     Friend WithEvents Link2 As LinkLabel
     Friend WithEvents Link3 As LinkLabel
-    Friend WithEvents ResultPanel As CommitLabel
     Friend WithEvents ResultLayout As TableLayoutPanel
     Friend WithEvents ReferenceButtonFlow As FlowLayoutPanel
     Friend WithEvents ReferenceLoadButton As Button
@@ -158,7 +154,6 @@ Partial Public Class Form1
     Friend WithEvents RobotRemoveButton As Button
     Friend WithEvents RobotClearButton As Button
     Friend WithEvents Caption35 As Label
-    Friend WithEvents ChartPanel As CommitLabel
     Friend WithEvents FooterLayout As TableLayoutPanel
     Friend WithEvents Grid1 As TableLayoutPanel
     Friend WithEvents ChartImage As PictureBox
@@ -236,17 +231,14 @@ Partial Public Class Form1
     Friend WithEvents Picture5 As PictureBox
     Friend WithEvents Grid3 As TableLayoutPanel
     Friend WithEvents ActionButton1 As OptionButton
-    Friend WithEvents MarkerView1 As CommitLabel
     Friend WithEvents Grid4 As TableLayoutPanel
     Friend WithEvents ActionButton3 As OptionButton
     Friend WithEvents ActionButton4 As OptionButton
     Friend WithEvents ActionButton2 As OptionButton
     Friend WithEvents ActionButton8 As OptionButton
-    Friend WithEvents MarkerView2 As CommitLabel
     Friend WithEvents Grid5 As TableLayoutPanel
     Friend WithEvents ActionButton6 As OptionButton
     Friend WithEvents ActionButton7 As OptionButton
-    Friend WithEvents MarkerView3 As CommitLabel
     Friend WithEvents Grid6 As TableLayoutPanel
     Friend WithEvents Grid8 As TableLayoutPanel
     Friend WithEvents Caption34 As Label

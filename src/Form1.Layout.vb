@@ -7,14 +7,14 @@ Partial Public Class Form1
         Me.Button2 = New System.Windows.Forms.Button
         Me.Flow8 = New System.Windows.Forms.FlowLayoutPanel
         Me.Caption32 = New System.Windows.Forms.Label
-        Me.DataSource = New ControlHost
-        Me.MainPanel = New CommitLabel
+        Me.wcMain = New ControlHost
+        Me.wpStart = New CommitLabel
         Me.ChartLayout = New System.Windows.Forms.TableLayoutPanel
         Me.CancelButton = New OptionButton
         Me.ApplyButton = New OptionButton
         Me.ChartButton = New OptionButton
         Me.ActionButton5 = New OptionButton
-        Me.SidePanel = New CommitLabel
+        Me.wpProjectInfo = New CommitLabel
         Me.LayoutTable = New System.Windows.Forms.TableLayoutPanel
         Me.ThresholdBox = New System.Windows.Forms.TextBox
         Me.ThresholdLabel = New System.Windows.Forms.Label
@@ -48,7 +48,7 @@ Partial Public Class Form1
         Me.Link1 = New System.Windows.Forms.LinkLabel
         Me.Link2 = New System.Windows.Forms.LinkLabel
         Me.Link3 = New System.Windows.Forms.LinkLabel
-        Me.ResultPanel = New CommitLabel
+        Me.wpCoordinates = New CommitLabel
         Me.ResultLayout = New System.Windows.Forms.TableLayoutPanel
         Me.ReferenceButtonFlow = New System.Windows.Forms.FlowLayoutPanel
         Me.ReferenceLoadButton = New System.Windows.Forms.Button
@@ -76,7 +76,7 @@ Partial Public Class Form1
         Me.RobotRemoveButton = New System.Windows.Forms.Button
         Me.RobotClearButton = New System.Windows.Forms.Button
         Me.Caption35 = New System.Windows.Forms.Label
-        Me.ChartPanel = New CommitLabel
+        Me.wpResult = New CommitLabel
         Me.FooterLayout = New System.Windows.Forms.TableLayoutPanel
         Me.Grid1 = New System.Windows.Forms.TableLayoutPanel
         Me.ChartImage = New System.Windows.Forms.PictureBox
@@ -154,17 +154,17 @@ Partial Public Class Form1
         Me.Picture5 = New System.Windows.Forms.PictureBox
         Me.Grid3 = New System.Windows.Forms.TableLayoutPanel
         Me.ActionButton1 = New OptionButton
-        Me.MarkerView1 = New CommitLabel
+        Me.wpFinally = New CommitLabel
         Me.Grid4 = New System.Windows.Forms.TableLayoutPanel
         Me.ActionButton3 = New OptionButton
         Me.ActionButton4 = New OptionButton
         Me.ActionButton2 = New OptionButton
         Me.ActionButton8 = New OptionButton
-        Me.MarkerView2 = New CommitLabel
+        Me.wpLanguage = New CommitLabel
         Me.Grid5 = New System.Windows.Forms.TableLayoutPanel
         Me.ActionButton6 = New OptionButton
         Me.ActionButton7 = New OptionButton
-        Me.MarkerView3 = New CommitLabel
+        Me.wpConfig = New CommitLabel
         Me.Grid6 = New System.Windows.Forms.TableLayoutPanel
         Me.Grid8 = New System.Windows.Forms.TableLayoutPanel
         Me.Caption34 = New System.Windows.Forms.Label
@@ -195,18 +195,18 @@ Partial Public Class Form1
         Me.Flow9 = New System.Windows.Forms.FlowLayoutPanel
         Me.Caption36 = New System.Windows.Forms.Label
         Me.Flow8.SuspendLayout()
-        CType(Me.DataSource, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.MainPanel.SuspendLayout()
+        CType(Me.wcMain, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.wpStart.SuspendLayout()
         Me.ChartLayout.SuspendLayout()
-        Me.SidePanel.SuspendLayout()
+        Me.wpProjectInfo.SuspendLayout()
         Me.LayoutTable.SuspendLayout()
         Me.OptionsFlow.SuspendLayout()
         Me.Flow7.SuspendLayout()
-        Me.ResultPanel.SuspendLayout()
+        Me.wpCoordinates.SuspendLayout()
         Me.ResultLayout.SuspendLayout()
         Me.ReferenceButtonFlow.SuspendLayout()
         Me.RobotButtonFlow.SuspendLayout()
-        Me.ChartPanel.SuspendLayout()
+        Me.wpResult.SuspendLayout()
         Me.FooterLayout.SuspendLayout()
         Me.Grid1.SuspendLayout()
         CType(Me.ChartImage, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -227,11 +227,11 @@ Partial Public Class Form1
         Me.Flow6.SuspendLayout()
         CType(Me.Picture5, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Grid3.SuspendLayout()
-        Me.MarkerView1.SuspendLayout()
+        Me.wpFinally.SuspendLayout()
         Me.Grid4.SuspendLayout()
-        Me.MarkerView2.SuspendLayout()
+        Me.wpLanguage.SuspendLayout()
         Me.Grid5.SuspendLayout()
-        Me.MarkerView3.SuspendLayout()
+        Me.wpConfig.SuspendLayout()
         Me.Grid6.SuspendLayout()
         Me.Grid8.SuspendLayout()
         Me.Grid7.SuspendLayout()
@@ -294,35 +294,35 @@ Partial Public Class Form1
         Me.Caption32.Size = New System.Drawing.Size(0, 13)
         Me.Caption32.TabIndex = 3
         '
-        'DataSource
+        'wcMain
         '
-        Me.DataSource.BackButtonToolTipText = "上一步"
-        Me.DataSource.Location = New System.Drawing.Point(0, 0)
-        Me.DataSource.Name = "DataSource"
-        Me.DataSource.Pages.Add(Me.MainPanel)
-        Me.DataSource.Pages.Add(Me.SidePanel)
-        Me.DataSource.Pages.Add(Me.ResultPanel)
-        Me.DataSource.Pages.Add(Me.ChartPanel)
-        Me.DataSource.Pages.Add(Me.MarkerView1)
-        Me.DataSource.Pages.Add(Me.MarkerView2)
-        Me.DataSource.Pages.Add(Me.MarkerView3)
-        Me.DataSource.Size = New System.Drawing.Size(756, 564)
-        Me.DataSource.TabIndex = 0
-        Me.DataSource.Title = "入库单"
-        Me.DataSource.TitleIcon = CType(resources.GetObject("Card1.TitleIcon"), System.Drawing.Icon)
+        Me.wcMain.BackButtonToolTipText = "上一步"
+        Me.wcMain.Location = New System.Drawing.Point(0, 0)
+        Me.wcMain.Name = "DataSource"
+        Me.wcMain.Pages.Add(Me.wpStart)
+        Me.wcMain.Pages.Add(Me.wpProjectInfo)
+        Me.wcMain.Pages.Add(Me.wpCoordinates)
+        Me.wcMain.Pages.Add(Me.wpResult)
+        Me.wcMain.Pages.Add(Me.wpFinally)
+        Me.wcMain.Pages.Add(Me.wpLanguage)
+        Me.wcMain.Pages.Add(Me.wpConfig)
+        Me.wcMain.Size = New System.Drawing.Size(756, 564)
+        Me.wcMain.TabIndex = 0
+        Me.wcMain.Title = "入库单"
+        Me.wcMain.TitleIcon = CType(resources.GetObject("Card1.TitleIcon"), System.Drawing.Icon)
         '
-        'MainPanel
+        'wpStart
         '
-        Me.MainPanel.AllowEdit = False
-        Me.MainPanel.ShowLabel = False
-        Me.MainPanel.AllowEmpty = False
-        Me.MainPanel.Controls.Add(Me.ChartLayout)
-        Me.MainPanel.LinkText = String.Empty
-        Me.MainPanel.Name = "MainPanel"
-        Me.MainPanel.AllowPaste = False
-        Me.MainPanel.ControlSize = New System.Drawing.Size(709, 409)
-        Me.MainPanel.TabIndex = 0
-        Me.MainPanel.Text = "是否启用直接入库功能"
+        Me.wpStart.AllowEdit = False
+        Me.wpStart.ShowLabel = False
+        Me.wpStart.AllowEmpty = False
+        Me.wpStart.Controls.Add(Me.ChartLayout)
+        Me.wpStart.LinkText = String.Empty
+        Me.wpStart.Name = "MainPanel"
+        Me.wpStart.AllowPaste = False
+        Me.wpStart.ControlSize = New System.Drawing.Size(709, 409)
+        Me.wpStart.TabIndex = 0
+        Me.wpStart.Text = "是否启用直接入库功能"
         '
         'ChartLayout
         '
@@ -403,16 +403,16 @@ Partial Public Class Form1
         Me.ActionButton5.Text = "库管员确认"
         Me.ActionButton5.UseVisualStyleBackColor = False
         '
-        'SidePanel
+        'wpProjectInfo
         '
-        Me.SidePanel.ShowLabel = False
-        Me.SidePanel.Controls.Add(Me.LayoutTable)
-        Me.SidePanel.Name = "SidePanel"
-        Me.SidePanel.Owner = Me.ResultPanel
-        Me.SidePanel.AllowPaste = False
-        Me.SidePanel.ControlSize = New System.Drawing.Size(709, 409)
-        Me.SidePanel.TabIndex = 1
-        Me.SidePanel.Text = "建立入库单"
+        Me.wpProjectInfo.ShowLabel = False
+        Me.wpProjectInfo.Controls.Add(Me.LayoutTable)
+        Me.wpProjectInfo.Name = "SidePanel"
+        Me.wpProjectInfo.Owner = Me.wpCoordinates
+        Me.wpProjectInfo.AllowPaste = False
+        Me.wpProjectInfo.ControlSize = New System.Drawing.Size(709, 409)
+        Me.wpProjectInfo.TabIndex = 1
+        Me.wpProjectInfo.Text = "建立入库单"
         '
         'LayoutTable
         '
@@ -767,15 +767,15 @@ Partial Public Class Form1
         Me.Link3.TabStop = True
         Me.Link3.Text = "上一行"
         '
-        'ResultPanel
+        'wpCoordinates
         '
-        Me.ResultPanel.ShowLabel = False
-        Me.ResultPanel.Controls.Add(Me.ResultLayout)
-        Me.ResultPanel.Name = "ResultPanel"
-        Me.ResultPanel.AllowPaste = False
-        Me.ResultPanel.ControlSize = New System.Drawing.Size(709, 409)
-        Me.ResultPanel.TabIndex = 2
-        Me.ResultPanel.Text = "物资转入清单"
+        Me.wpCoordinates.ShowLabel = False
+        Me.wpCoordinates.Controls.Add(Me.ResultLayout)
+        Me.wpCoordinates.Name = "ResultPanel"
+        Me.wpCoordinates.AllowPaste = False
+        Me.wpCoordinates.ControlSize = New System.Drawing.Size(709, 409)
+        Me.wpCoordinates.TabIndex = 2
+        Me.wpCoordinates.Text = "物资转入清单"
         '
         'ResultLayout
         '
@@ -1043,17 +1043,17 @@ Partial Public Class Form1
         Me.Caption35.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.Caption35.Visible = False
         '
-        'ChartPanel
+        'wpResult
         '
-        Me.ChartPanel.ShowLabel = False
-        Me.ChartPanel.AllowEmpty = False
-        Me.ChartPanel.Controls.Add(Me.FooterLayout)
-        Me.ChartPanel.Name = "ChartPanel"
-        Me.ChartPanel.Owner = Me.MarkerView1
-        Me.ChartPanel.AllowPaste = False
-        Me.ChartPanel.ControlSize = New System.Drawing.Size(709, 409)
-        Me.ChartPanel.TabIndex = 3
-        Me.ChartPanel.Text = "入库单"
+        Me.wpResult.ShowLabel = False
+        Me.wpResult.AllowEmpty = False
+        Me.wpResult.Controls.Add(Me.FooterLayout)
+        Me.wpResult.Name = "ChartPanel"
+        Me.wpResult.Owner = Me.wpFinally
+        Me.wpResult.AllowPaste = False
+        Me.wpResult.ControlSize = New System.Drawing.Size(709, 409)
+        Me.wpResult.TabIndex = 3
+        Me.wpResult.Text = "入库单"
         '
         'FooterLayout
         '
@@ -1986,16 +1986,16 @@ Partial Public Class Form1
         Me.ActionButton1.Text = "建议"
         Me.ActionButton1.UseVisualStyleBackColor = False
         '
-        'MarkerView1
+        'wpFinally
         '
-        Me.MarkerView1.ShowLabel = False
-        Me.MarkerView1.Controls.Add(Me.Grid4)
-        Me.MarkerView1.Name = "MarkerView1"
-        Me.MarkerView1.Owner = Me.MainPanel
-        Me.MarkerView1.AllowPaste = False
-        Me.MarkerView1.ControlSize = New System.Drawing.Size(709, 409)
-        Me.MarkerView1.TabIndex = 4
-        Me.MarkerView1.Text = "确认"
+        Me.wpFinally.ShowLabel = False
+        Me.wpFinally.Controls.Add(Me.Grid4)
+        Me.wpFinally.Name = "MarkerView1"
+        Me.wpFinally.Owner = Me.wpStart
+        Me.wpFinally.AllowPaste = False
+        Me.wpFinally.ControlSize = New System.Drawing.Size(709, 409)
+        Me.wpFinally.TabIndex = 4
+        Me.wpFinally.Text = "确认"
         '
         'Grid4
         '
@@ -2074,17 +2074,17 @@ Partial Public Class Form1
         Me.ActionButton8.Text = ""
         Me.ActionButton8.UseVisualStyleBackColor = False
         '
-        'MarkerView2
+        'wpLanguage
         '
-        Me.MarkerView2.AllowEdit = False
-        Me.MarkerView2.ShowLabel = False
-        Me.MarkerView2.AllowEmpty = False
-        Me.MarkerView2.Controls.Add(Me.Grid5)
-        Me.MarkerView2.Name = "MarkerView2"
-        Me.MarkerView2.AllowPaste = False
-        Me.MarkerView2.ControlSize = New System.Drawing.Size(709, 409)
-        Me.MarkerView2.TabIndex = 5
-        Me.MarkerView2.Text = ""
+        Me.wpLanguage.AllowEdit = False
+        Me.wpLanguage.ShowLabel = False
+        Me.wpLanguage.AllowEmpty = False
+        Me.wpLanguage.Controls.Add(Me.Grid5)
+        Me.wpLanguage.Name = "MarkerView2"
+        Me.wpLanguage.AllowPaste = False
+        Me.wpLanguage.ControlSize = New System.Drawing.Size(709, 409)
+        Me.wpLanguage.TabIndex = 5
+        Me.wpLanguage.Text = ""
         '
         'Grid5
         '
@@ -2131,17 +2131,17 @@ Partial Public Class Form1
         Me.ActionButton7.Text = ""
         Me.ActionButton7.UseVisualStyleBackColor = False
         '
-        'MarkerView3
+        'wpConfig
         '
-        Me.MarkerView3.ShowLabel = False
-        Me.MarkerView3.AllowEmpty = False
-        Me.MarkerView3.Controls.Add(Me.Grid6)
-        Me.MarkerView3.Name = "MarkerView3"
-        Me.MarkerView3.Owner = Me.MainPanel
-        Me.MarkerView3.AllowPaste = False
-        Me.MarkerView3.ControlSize = New System.Drawing.Size(709, 409)
-        Me.MarkerView3.TabIndex = 6
-        Me.MarkerView3.Text = "打印了"
+        Me.wpConfig.ShowLabel = False
+        Me.wpConfig.AllowEmpty = False
+        Me.wpConfig.Controls.Add(Me.Grid6)
+        Me.wpConfig.Name = "MarkerView3"
+        Me.wpConfig.Owner = Me.wpStart
+        Me.wpConfig.AllowPaste = False
+        Me.wpConfig.ControlSize = New System.Drawing.Size(709, 409)
+        Me.wpConfig.TabIndex = 6
+        Me.wpConfig.Text = "打印了"
         '
         'Grid6
         '
@@ -2473,7 +2473,7 @@ Partial Public Class Form1
         Me.ClientSize = New System.Drawing.Size(756, 564)
         Me.Controls.Add(Me.Button6)
         Me.Controls.Add(Me.Flow8)
-        Me.Controls.Add(Me.DataSource)
+        Me.Controls.Add(Me.wcMain)
         Me.Controls.Add(Me.MenuStrip1)
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.KeyPreview = True
@@ -2482,23 +2482,23 @@ Partial Public Class Form1
         Me.Text = "Form1"
         Me.Flow8.ResumeLayout(False)
         Me.Flow8.PerformLayout()
-        CType(Me.DataSource, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.MainPanel.ResumeLayout(False)
-        Me.MainPanel.PerformLayout()
+        CType(Me.wcMain, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.wpStart.ResumeLayout(False)
+        Me.wpStart.PerformLayout()
         Me.ChartLayout.ResumeLayout(False)
-        Me.SidePanel.ResumeLayout(False)
+        Me.wpProjectInfo.ResumeLayout(False)
         Me.LayoutTable.ResumeLayout(False)
         Me.LayoutTable.PerformLayout()
         Me.OptionsFlow.ResumeLayout(False)
         Me.OptionsFlow.PerformLayout()
         Me.Flow7.ResumeLayout(False)
         Me.Flow7.PerformLayout()
-        Me.ResultPanel.ResumeLayout(False)
+        Me.wpCoordinates.ResumeLayout(False)
         Me.ResultLayout.ResumeLayout(False)
         Me.ResultLayout.PerformLayout()
         Me.ReferenceButtonFlow.ResumeLayout(False)
         Me.RobotButtonFlow.ResumeLayout(False)
-        Me.ChartPanel.ResumeLayout(False)
+        Me.wpResult.ResumeLayout(False)
         Me.FooterLayout.ResumeLayout(False)
         Me.Grid1.ResumeLayout(False)
         Me.Grid1.PerformLayout()
@@ -2530,11 +2530,11 @@ Partial Public Class Form1
         Me.Flow6.PerformLayout()
         CType(Me.Picture5, System.ComponentModel.ISupportInitialize).EndInit()
         Me.Grid3.ResumeLayout(False)
-        Me.MarkerView1.ResumeLayout(False)
+        Me.wpFinally.ResumeLayout(False)
         Me.Grid4.ResumeLayout(False)
-        Me.MarkerView2.ResumeLayout(False)
+        Me.wpLanguage.ResumeLayout(False)
         Me.Grid5.ResumeLayout(False)
-        Me.MarkerView3.ResumeLayout(False)
+        Me.wpConfig.ResumeLayout(False)
         Me.Grid6.ResumeLayout(False)
         Me.Grid6.PerformLayout()
         Me.Grid8.ResumeLayout(False)

@@ -275,7 +275,7 @@ Partial Public Class Form1
         AddHandler Me.GetSidePanel.LinkActivated, AddressOf ValidateBeforePrint
 
         If Me._appSettings.Language = String.Empty Then
-            Me.GetDataSource.ShowPage(Me.MarkerView2, False)
+            Me.GetDataSource.ShowPage(Me.wpLanguage, False)
         Else
             Select Case Me._appSettings.Language
                 Case My.Resources.SubLanguage_English
@@ -550,7 +550,7 @@ Partial Public Class Form1
         End Select
         'Eventhandler setzen, da beim Festlegen des Index ein Eventhandler aufgerufen wurde.
         AddHandler Me.Selector2.SelectedIndexChanged, AddressOf ApplyLanguageSelection
-        Me.GetDataSource.ShowPage(Me.MarkerView3, False)
+        Me.GetDataSource.ShowPage(Me.wpConfig, False)
 
     End Sub
 

@@ -115,7 +115,7 @@ Partial Public Class Form1
         AddHandler ApplyButton.Click, AddressOf OnOpenButtonClicked
         AddHandler ChartButton.Click, AddressOf OnLanguageComboLoaded
         AddHandler ActionButton5.Click, AddressOf OnShowAboutClick
-        AddHandler MainPanel.VisibleChanged, AddressOf OnPanelVisibleChanged
+        AddHandler wpStart.VisibleChanged, AddressOf OnPanelVisibleChanged
         For Each rb As RadioButton In New RadioButton() {OptionRadioA, OptionRadioB, OptionRadioC, OptionRadioD}
             AddHandler rb.CheckedChanged, AddressOf OnSourceChanged
         Next
@@ -140,7 +140,7 @@ Partial Public Class Form1
         AddHandler HistoryList.MouseDoubleClick, AddressOf EditFirstListItem
         AddHandler ResultList.MouseDoubleClick, AddressOf EditSecondListItem
         AddHandler ToolStripMenuItem2.Click, AddressOf OnImportClick
-        AddHandler ResultPanel.VisibleChanged, AddressOf SyncEnabledFromSender
+        AddHandler wpCoordinates.VisibleChanged, AddressOf SyncEnabledFromSender
         AddHandler ChartImage.Paint, AddressOf DrawChartOnPaint
         AddHandler Option1.CheckedChanged, AddressOf OnUnitChanged
         AddHandler Option2.CheckedChanged, AddressOf OnScaleChanged
@@ -185,16 +185,16 @@ Partial Public Class Form1
 
     ' The code reads the controls that InitializeComponent creates under these names too.
     Private Function GetDataSource() As ControlHost
-        Return DataSource
+        Return wcMain
     End Function
     Private Function GetSidePanel() As CommitLabel
-        Return SidePanel
+        Return wpProjectInfo
     End Function
     Private Function GetResultPanel() As CommitLabel
-        Return ResultPanel
+        Return wpCoordinates
     End Function
     Private Function GetChartPanel() As CommitLabel
-        Return ChartPanel
+        Return wpResult
     End Function
     Private Function GetFitLayout() As TableLayoutPanel
         Return FitLayout
@@ -346,7 +346,7 @@ Partial Public Class Form1
     End Property
     Friend ReadOnly Property NewUpgradeNumber() As CommitLabel
         Get
-            Return MainPanel
+            Return wpStart
         End Get
     End Property
     Friend ReadOnly Property AuthKey() As TextBox

@@ -12,14 +12,14 @@ Public Class MainFormTests
         Try
             form.Show()
             Application.DoEvents()
-            Assert.True(form.MarkerView2.Visible)
-            Assert.False(form.MainPanel.Visible)
+            Assert.True(form.wpLanguage.Visible)
+            Assert.False(form.wpStart.Visible)
             ' A settings file that can't be read starts the same way.
             File.WriteAllText(settingsFile, "not a settings file")
             Using second As New Form1
                 second.Show()
                 Application.DoEvents()
-                Assert.True(second.MarkerView2.Visible)
+                Assert.True(second.wpLanguage.Visible)
             End Using
         Finally
             form.Dispose()

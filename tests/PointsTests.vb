@@ -9,7 +9,7 @@ Public Class PointsTests
         Dim f As New Form1
         f.Show()
         Application.DoEvents()
-        f.DataSource.ShowPage(f.ResultPanel, False)
+        f.wcMain.ShowPage(f.wpCoordinates, False)
         Application.DoEvents()
         Return f
     End Function
@@ -53,7 +53,7 @@ Public Class PointsTests
         Try
             AddPointsAndFit(f, New Double(4, 2) {})
             Assert.False(f.Caption35.Visible)
-            Assert.True(f.ResultPanel.AllowEmpty)
+            Assert.True(f.wpCoordinates.AllowEmpty)
             Assert.NotEqual(String.Empty, f.Input5.Text)
             Assert.Equal(Frame.PositionX, Kinematics.TargetPose.PositionX, 1)
             Assert.Equal(Frame.PositionZ, Kinematics.TargetPose.PositionZ, 1)
@@ -97,7 +97,7 @@ Public Class PointsTests
             Run(f, "ResetCalibrationListViews")
             Assert.True(f.Caption35.Visible)
             Assert.Equal(StringTable.abr(534144541) & Localizer.FormatTranslated(StringTable.abr(534144524), Nothing), f.Caption35.Text)
-            Assert.False(f.ResultPanel.AllowEmpty)
+            Assert.False(f.wpCoordinates.AllowEmpty)
             Assert.Equal(0, Kinematics.LinkCount)
         Finally
             f.Dispose()

@@ -44,17 +44,17 @@ Public Class ProjectPageTests
         Dim form As New Form1
         Try
             form.Show()
-            form.DataSource.ShowPage(form.SidePanel, False)
+            form.wcMain.ShowPage(form.wpProjectInfo, False)
             Application.DoEvents()
-            Dim clickNext As Action = Sub() form.DataSource.nextButton.PerformClick()
+            Dim clickNext As Action = Sub() form.wcMain.nextButton.PerformClick()
             Assert.Equal(1, MessagesDuring(clickNext))
-            Assert.True(form.SidePanel.Visible)
+            Assert.True(form.wpProjectInfo.Visible)
             form.OptionRadioB.Checked = True
             Assert.Equal(1, MessagesDuring(clickNext))
-            Assert.True(form.SidePanel.Visible)
+            Assert.True(form.wpProjectInfo.Visible)
             form.ScaleBox.Text = "Robot 1"
             Assert.Equal(0, MessagesDuring(clickNext))
-            Assert.True(form.ResultPanel.Visible)
+            Assert.True(form.wpCoordinates.Visible)
         Finally
             form.Dispose()
         End Try

@@ -44,7 +44,7 @@ Public Class ResultsTests
             Run(f, "OnConfirmLicenseUse", f.ActionButton1, EventArgs.Empty)
             answer.Dispose()
             Assert.Equal({Localizer.FormatTranslated(StringTable.abr(534144937), Nothing), Localizer.FormatTranslated("ERROR", Nothing)}, captions)
-            Assert.False(f.ChartPanel.AllowEmpty)
+            Assert.False(f.wpResult.AllowEmpty)
             Assert.Equal(0, f.Panel1.Controls.GetChildIndex(f.Grid3))
         Finally
             f.Dispose()

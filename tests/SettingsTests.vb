@@ -9,9 +9,9 @@ Public Class SettingsTests
         Try
             first.Show()
             Application.DoEvents()
-            Assert.True(first.MarkerView2.Visible)
+            Assert.True(first.wpLanguage.Visible)
             first.ActionButton6.PerformClick()
-            Assert.True(first.MainPanel.Visible)
+            Assert.True(first.wpStart.Visible)
             ' What closing the form does before it ends the program.
             GetType(Form1).GetMethod("SaveSettings", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(first, Nothing)
             first.Dispose()
@@ -20,7 +20,7 @@ Public Class SettingsTests
             Using second As New Form1
                 second.Show()
                 Application.DoEvents()
-                Assert.True(second.MainPanel.Visible)
+                Assert.True(second.wpStart.Visible)
                 Assert.Equal(Localizer.DisplayLanguage.Ger, Localizer.CurrentLanguage)
                 Assert.Equal(0, second.Selector2.SelectedIndex)
             End Using
