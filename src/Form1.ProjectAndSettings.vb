@@ -293,7 +293,7 @@ Partial Public Class Form1
             'Translate method updaten
             Localizer.TranslateControls(Me, True)
 
-            Me.GetDataSource.ShowPage(Me.NewUpgradeNumber, False)
+            Me.GetDataSource.ShowPage(Me.wpStart, False)
         End If
 
 
@@ -460,14 +460,14 @@ Partial Public Class Form1
     Private Sub SelectLanguageSecond(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Localizer.CurrentLanguage = Localizer.DisplayLanguage.Ger
         Localizer.TranslateControls(Me, True)
-        Me.GetDataSource.ShowPage(Me.NewUpgradeNumber, False)
+        Me.GetDataSource.ShowPage(Me.wpStart, False)
     End Sub
 
 
     Private Sub SelectLanguageFirst(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Localizer.CurrentLanguage = Localizer.DisplayLanguage.Eng
         Localizer.TranslateControls(Me, True)
-        Me.GetDataSource.ShowPage(Me.NewUpgradeNumber, False)
+        Me.GetDataSource.ShowPage(Me.wpStart, False)
     End Sub
 #End Region
 
@@ -568,7 +568,7 @@ Partial Public Class Form1
 #End Region
 
     Private Sub OnPanelVisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If Me.NewUpgradeNumber.Visible = True AndAlso Me.ReportPath <> String.Empty Then Me.NewUpgradeNumber.AllowEmpty = True
+        If Me.wpStart.Visible = True AndAlso Me.ReportPath <> String.Empty Then Me.wpStart.AllowEmpty = True
 
     End Sub
 

@@ -344,11 +344,6 @@ Partial Public Class Form1
             Return Button7
         End Get
     End Property
-    Friend ReadOnly Property NewUpgradeNumber() As CommitLabel
-        Get
-            Return wpStart
-        End Get
-    End Property
     Friend ReadOnly Property AuthKey() As TextBox
         Get
             Return Input19
