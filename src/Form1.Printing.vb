@@ -190,35 +190,28 @@ Partial Public Class Form1
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534140577), Nothing), NFont, EBrush, x, y - NFont.GetHeight)
         y = y + 40
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534140403), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XX As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534140403), Nothing) + StringTable.abr(534146311), BFont)
-        x = CInt(XX + (XSize.Width + 5))
+        x = CInt(x + (XSize.Width + 5))
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534146343), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XY As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534146343), Nothing) + StringTable.abr(534146311), BFont)
-        x = CInt(XY + (XSize.Width + 2))
+        x = CInt(x + (XSize.Width + 2))
         ' Result values use the larger 0.2-inch font. The + 2 drops them 2 units below the row
         ' line so they sit closer to the smaller labels.
         e.Graphics.DrawString(Input5().Text + StringTable.abr(534145938), POFont, NBrush, x, y - POFont.GetHeight + 2)
-        Dim XZ As Single = x
         XSize = e.Graphics.MeasureString(Input5().Text + StringTable.abr(534145938), POFont)
-        x = CInt(XZ + (XSize.Width + 6))
+        x = CInt(x + (XSize.Width + 6))
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534146391), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XAE As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534146391), Nothing) + StringTable.abr(534146311), BFont)
-        x = CInt(XAE + (XSize.Width + 2))
+        x = CInt(x + (XSize.Width + 2))
         e.Graphics.DrawString(Input11().Text + StringTable.abr(534145938), POFont, NBrush, x, y - POFont.GetHeight + 2)
-        Dim XAF As Single = x
         XSize = e.Graphics.MeasureString(Input11().Text + StringTable.abr(534145938), POFont)
-        x = CInt(XAF + (XSize.Width + 6))
+        x = CInt(x + (XSize.Width + 6))
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534146375), Nothing) + StringTable.abr(534146311), BFont, EBrush, x, y - BFont.GetHeight)
-        Dim XAG As Single = x
         XSize = e.Graphics.MeasureString(Localizer.FormatTranslated(StringTable.abr(534146375), Nothing) + StringTable.abr(534146311), BFont)
-        x = CInt(XAG + (XSize.Width + 2))
+        x = CInt(x + (XSize.Width + 2))
         e.Graphics.DrawString(Input12().Text + StringTable.abr(534145938), POFont, NBrush, x, y - POFont.GetHeight + 2)
-        Dim XAH As Single = x
         XSize = e.Graphics.MeasureString(Input12().Text + StringTable.abr(534145938), POFont)
-        x = CInt(XAH + (XSize.Width + 6))
+        x = CInt(x + (XSize.Width + 6))
         x = PageAreaL
         y = y + 40
         e.Graphics.DrawString(Localizer.FormatTranslated(StringTable.abr(534146427), Nothing), BFont, EBrush, x, y - BFont.GetHeight)
