@@ -14,43 +14,43 @@ Partial Public Class Form1
     Private Sub RunAlignment()
         Try
             _isFitting = True
-            Dim mini As Double
-            Dim minid As Integer
-            Dim DTemp As Double
+            Dim farthestDistance As Double
+            Dim farthestIndex As Integer
+            Dim distance As Double
             Dim reference As Kinematics.Pose
             Dim stepSize As Double
             Dim offset As Kinematics.Pose
             For i = 1 To Kinematics.LinkCount
-                mini = 0
+                farthestDistance = 0
                 For j = 1 To Kinematics.LinkCount
                     ' A point is skipped only if its X, Y and Z all equal StartPose's.
                     ' Points already taken are overwritten with StartPose below, and this check
                     ' keeps them out.
                     If Not Kinematics.JointPoses(j).PositionX = Kinematics.StartPose.PositionX Or Not Kinematics.JointPoses(j).PositionY = Kinematics.StartPose.PositionY Or Not Kinematics.JointPoses(j).PositionZ = Kinematics.StartPose.PositionZ Then
-                        DTemp = Kinematics.PositionDistance(Kinematics.JointPoses(j), reference)
+                        distance = Kinematics.PositionDistance(Kinematics.JointPoses(j), reference)
                         ' The test is strictly greater, so the farthest point wins and ties keep
-                        ' the lower index. If no point qualifies, minid keeps its value from the
-                        ' previous round.
-                        If DTemp > mini Then
-                            mini = DTemp
-                            minid = j
+                        ' the lower index. If no point qualifies, farthestIndex keeps its value
+                        ' from the previous round.
+                        If distance > farthestDistance Then
+                            farthestDistance = distance
+                            farthestIndex = j
                         End If
                     End If
                 Next j
                 ' The chosen point becomes the reference for the next round, so each next point is
                 ' the one farthest from the last one taken.
-                reference = Kinematics.JointPoses(minid)
+                reference = Kinematics.JointPoses(farthestIndex)
                 ' Keeps the point's original index as text. It is turned back with CInt further
                 ' down, so results land at the point's original slot in RobotSamples.
-                _slotUnits(i) = CStr(minid)
-                _labels(i) = LabelNames(minid)
-                _coordinateSlots(i) = Kinematics.JointPoses(minid)
+                _slotUnits(i) = CStr(farthestIndex)
+                _labels(i) = LabelNames(farthestIndex)
+                _coordinateSlots(i) = Kinematics.JointPoses(farthestIndex)
                 ' Must come after the copy into _coordinateSlots, because it destroys the measured
                 ' value in JointPoses.
-                Kinematics.JointPoses(minid) = Kinematics.StartPose
+                Kinematics.JointPoses(farthestIndex) = Kinematics.StartPose
                 ' The nominal poses are reordered the same way, so measured and nominal stay
                 ' paired by index.
-                _referencePoses(i) = Kinematics.DhParams(minid)
+                _referencePoses(i) = Kinematics.DhParams(farthestIndex)
             Next i
             '--------------------------------------------------------
             For i = 1 To Kinematics.LinkCount
